@@ -1,0 +1,95 @@
+using System;
+
+
+using System.Drawing;
+using System.Collections;
+using System.Windows.Forms;
+
+namespace Gartavan.ImageKit.Win
+{
+    /// <summary>
+    /// Orders IKSORTDATA items by file name, picture area or matched extension, and by the given
+    /// SortOrder. The items must be IKSORTDATA; any other object makes the casts throw.
+    /// </summary>
+    internal sealed class ThumbnailComparer : IComparer
+    {
+        private ThumbnailSort sortKind;
+        private SortOrder order;
+        private string[] extensions;
+
+        public ThumbnailComparer(ThumbnailSort sort, SortOrder sortOrder, string[] fileExtArray)
+        {
+            sortKind = sort;
+            order = sortOrder;
+            extensions = fileExtArray;
+        }
+
+        public int Compare(object x, object y)
+        {
+            switch (sortKind)
+            {
+                case ThumbnailSort.Name:
+                    // The case-insensitive name comparison is negated for a descending order.
+                    return ((order == SortOrder.Ascending) ? 1 : -1) * string.Compare(((IKSORTDATA)x).pFileName, ((IKSORTDATA)y).pFileName, true);
+                case ThumbnailSort.Size:
+                    {
+                        // Orders by pixel area, not by width or height alone. For example, 100x50
+                        // against 80x80 gives 5000 - 6400 = -1400, so the first sorts lower when
+                        // ascending.
+                        int n = ((IKSORTDATA)x).Size.Width * ((IKSORTDATA)x).Size.Height;
+                        int n2 = ((IKSORTDATA)y).Size.Width * ((IKSORTDATA)y).Size.Height;
+                        return ((order == SortOrder.Ascending) ? 1 : -1) * (n - n2);
+                    }
+                case ThumbnailSort.Ext:
+                    {
+                        // Slot 0 holds the extension found for y and slot 1 the one for x. A name
+                        // that matches no entry leaves its slot null, and string.Compare places
+                        // null before any string.
+                        string[] array = new string[2];
+                        for (int i = 0; i < 2; i++)
+                        {
+                            string c = ((i == 0) ? ((IKSORTDATA)y).pFileName : ((IKSORTDATA)x).pFileName).ToUpper();
+                            for (int j = 0; j < extensions.Length; j++)
+                            {
+                                // Empty entries in the extension list are skipped.
+                                if (extensions[j].Length < 1)
+                                {
+                                    continue;
+                                }
+                                // Takes the text after the first '.'. When there is no '.',
+                                // IndexOf returns -1, so Substring(0) keeps the whole entry.
+                                int num = extensions[j].IndexOf('.');
+                                string text;
+                                try
+                                {
+                                    text = extensions[j].Substring(num + 1).ToUpper();
+                                }
+                                catch
+                                {
+                                    text = "";
+                                }
+                                string b = ".*." + text;
+                                if (string.Compare(c, b, true) == 0)
+                                {
+                                    array[i] = text;
+                                    break;
+                                }
+                            }
+                        }
+                        switch (order)
+                        {
+                            case SortOrder.Ascending:
+                                // Compares slot 0 (y) with slot 1 (x). The descending case swaps
+                                // the operands.
+                                return string.Compare(array[0], array[1], true);
+                            default:
+                                return string.Compare(array[1], array[0], true);
+                        }
+                    }
+                default:
+                    // Unknown sort kinds treat every pair as equal.
+                    return 0;
+            }
+        }
+    }
+}

@@ -1,0 +1,56 @@
+Partial Class frmWorkTiff
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DataTable2 As System.Data.DataTable
+    Friend WithEvents DataColumn3 As System.Data.DataColumn
+    Friend WithEvents DataColumn4 As System.Data.DataColumn
+    Friend WithEvents timPan As System.Windows.Forms.Timer
+    Friend WithEvents lblPropertyMsg As System.Windows.Forms.Label
+    Friend WithEvents btnThumbnailDelete As System.Windows.Forms.Button
+    Friend WithEvents TimerNameEditMsg As System.Windows.Forms.Timer
+    Friend WithEvents SplitCont2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents AxIK9 As AxImageKit9Lib.AxImageKit
+    Friend WithEvents btnOut As System.Windows.Forms.Button
+    Friend WithEvents tabTifView As System.Windows.Forms.TabPage
+    Friend WithEvents Panel11 As System.Windows.Forms.Panel
+    Friend WithEvents btnIk9Next As System.Windows.Forms.Button
+    Friend WithEvents btnIk9Before As System.Windows.Forms.Button
+    Friend WithEvents IK9 As AxImageKit9Lib.AxImageKit
+    Friend WithEvents btnIk9InitView As System.Windows.Forms.Button
+    Friend WithEvents optIk9Drag As System.Windows.Forms.RadioButton
+    Friend WithEvents optIk9Rect As System.Windows.Forms.RadioButton
+    Friend WithEvents iK9Scale As System.Windows.Forms.TrackBar
+    Friend WithEvents btnPropertyAllFile As System.Windows.Forms.Button
+    Friend WithEvents Ik9Edit As AxImageKit9Lib.AxImageKit
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents btnImageUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnImageEdit As System.Windows.Forms.Button
+    Friend WithEvents TolMail As System.Windows.Forms.ToolStrip
+    Friend WithEvents tolTitleInfo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tolOpenFolder As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tolOpenFile As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tolOpenScan As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tolGetCsvList As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tolGetCsvOne As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tolSelectViewType As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tolListView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tolThumbnailLarge As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tolThumbnailMedium As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tolThumbnailSmall As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tolDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tolUndoDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tolAllGroup As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tolSetGroup As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tolClearGroup As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tolRename As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tolUndoName As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tolUpList As System.Windows.Forms.ToolStripButton
+End Class
