@@ -27,6 +27,7 @@ namespace ImageKit9Lib
     { 
         ikRemoveNoiseGray, 
         ikRemoveNoiseRGB, 
+        NOISE_INCREASE, 
     }
 
     /// <summary>
@@ -64,6 +65,11 @@ namespace ImageKit9Lib
         ikSaveTIFFJPEG, 
         ikSaveJPEGExif, 
         ikSaveJPEGProgressExif, 
+        SF_TIFF_MONONG4, 
+        SF_TIFF_BY_DEVICE, 
+        TIFF_EXTENDED, 
+        TIFF_EXTENDEDMMR, 
+        PreferredTIFFFormat, 
     }
 
     /// <summary>
@@ -88,5 +94,79 @@ namespace ImageKit9Lib
         ikSaveDlgJPEG2000Stream = 13, 
         ikSaveDlgSXFP21 = 14, 
         ikSaveDlgSXFSFC = 15, 
+    }
+
+    /// <summary>
+    /// DISP_ZOOM comes last, so it is 3: callers pass CType(3, DispModeConstants) after setting
+    /// the display scale themselves.
+    /// </summary>
+    public enum DispModeConstants
+    { 
+        DISP_FIT, 
+        DISP_1TO1_FITWIDTH, 
+        DISP_1TO1_FITHEIGHT, 
+        DISP_ZOOM, 
+    }
+
+    public enum ScrollDirConstants
+    { 
+    }
+
+    public enum ScanCapabilityConstants
+    { 
+    }
+
+    public enum CreateVectImageConstants
+    { 
+    }
+
+    public enum StringFormatFlagsConstants
+    { 
+    }
+
+    public enum DeviceUnitModeConstants
+    { 
+    }
+
+    public enum AreaSelectModeConstants
+    { 
+        SELECT_AREA, 
+    }
+
+    public enum EditToolBarModeConstants
+    { 
+        EDITBAR_NONE, 
+        OFFMODE, 
+        PALETTEMODE, 
+        RECTMODE, 
+    }
+
+    public enum StretchModeConstants
+    { 
+        ELLIPSESTRETCH, 
+        FITTOSIZESTRETCH, 
+    }
+
+    /// <summary>
+    /// The scan caller's list gives 1 for the mode without a user interface.
+    /// </summary>
+    public enum ScanUIModeConstants
+    { 
+        SCAN_UI_NONE = 1, 
+    }
+
+    public enum ScanTransferConstants
+    { 
+        SCAN_TRANSFER_FILE, 
+    }
+
+    public enum ScanCompressionConstants
+    { 
+        SCAN_COMP_DEFAULT, 
+    }
+
+    public enum ScanFileFormatConstants
+    { 
+        SCAN_FF_DEFAULT, 
     }
 }

@@ -138,4 +138,32 @@ namespace ImageKit9Lib
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(2)]
         bool Show([In] bool Show);
     }
+
+    /// <summary>
+    /// Coclass interfaces: each carries its default interface's Guid and names the class that
+    /// creates it, so callers can write new ImageKit() and get an ImageKitClass.
+    /// </summary>
+    [ComImport, Guid("EDFF115B-4B46-4A57-BD90-D5BEB45147FE"), CoClass(typeof(ImageKitClass))]
+    public interface ImageKit : IImageKit, _IImageKitEvents_Event
+    {
+    }
+
+    /// <summary>
+    /// The control's events reach callers through the AxImageKit wrapper, so none are declared
+    /// here.
+    /// </summary>
+    [TypeLibType((short) 0x10), ComVisible(false)]
+    public interface _IImageKitEvents_Event
+    {
+    }
+
+    [ComImport, Guid("A3386EB2-68F3-45BA-980E-34E5E7C42C9E"), CoClass(typeof(MagnifierClass))]
+    public interface Magnifier : IMagnifier
+    {
+    }
+
+    [ComImport, Guid("B3FBDCC1-4B78-48D1-ABEA-A88F358A106A"), CoClass(typeof(PanWindowClass))]
+    public interface PanWindow : IPanWindow
+    {
+    }
 }

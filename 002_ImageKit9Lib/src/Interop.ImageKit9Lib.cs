@@ -164,7 +164,9 @@ namespace ImageKit9Lib
 		ikVectorEMF,
 		ikVectorDXF,
 		ikVectorSVG,
-		ikVectorSXF
+		ikVectorSXF,
+		COLOR_IMAGE,
+		BINARY_IMAGE
 	}
 
 	/// <summary>
@@ -384,7 +386,8 @@ namespace ImageKit9Lib
 		ikLoadSVG,
 		ikLoadJPEG2000,
 		ikLoadSXFP21,
-		ikLoadSXFSFC
+		ikLoadSXFSFC,
+		LF_NORMAL
 	}
 
 	/// <summary>
