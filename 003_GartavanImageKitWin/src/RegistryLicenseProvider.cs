@@ -20,11 +20,11 @@ namespace Gartavan.ImageKit.Win
 			sCulture = sCulture.ToUpper();
 			if (sCulture.CompareTo(ResourceStrings.ResourceTextAt392()) == 0)
 			{
-				sMessage = ResourceStrings.ResourceTextAt124();
+				sMessage = ResourceStrings.ResourceTextAt124() as string;
 			}
 			else
 			{
-				sMessage = ResourceStrings.ResourceTextAt0();
+				sMessage = ResourceStrings.ResourceTextAt0() as string;
 			}
 		}
 
@@ -39,14 +39,14 @@ namespace Gartavan.ImageKit.Win
 			{
 				// If the key or the value is absent, the code falls through to the failure path
 				// rather than granting a license.
-				Microsoft.Win32.RegistryKey subKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(ResourceStrings.ResourceTextAt240());
+				Microsoft.Win32.RegistryKey subKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(ResourceStrings.ResourceTextAt240() as string);
 				if (subKey != null)
 				{
 					string sEnable = (string)subKey.GetValue(type.GUID.ToString());
 					if (sEnable != null)
 					{
 						// The comparison is case-sensitive, since ignoreCase is false.
-						if (string.Compare(ResourceStrings.ResourceTextAt210(), sEnable, false) == 0)
+						if (string.Compare(ResourceStrings.ResourceTextAt210() as string, sEnable, false) == 0)
 						{
 							// 使用可能
 							return new TypeLicense(type);

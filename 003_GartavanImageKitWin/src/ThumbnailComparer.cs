@@ -28,7 +28,7 @@ namespace Gartavan.ImageKit.Win
         {
             switch (sortKind)
             {
-                case ThumbnailSort.Name:
+                case ThumbnailSort.FileName:
                     // The case-insensitive name comparison is negated for a descending order.
                     return ((order == SortOrder.Ascending) ? 1 : -1) * string.Compare(((IKSORTDATA)x).pFileName, ((IKSORTDATA)y).pFileName, true);
                 case ThumbnailSort.Size:
@@ -40,7 +40,7 @@ namespace Gartavan.ImageKit.Win
                         int n2 = ((IKSORTDATA)y).Size.Width * ((IKSORTDATA)y).Size.Height;
                         return ((order == SortOrder.Ascending) ? 1 : -1) * (n - n2);
                     }
-                case ThumbnailSort.Ext:
+                case ThumbnailSort.FileExtName:
                     {
                         // Slot 0 holds the extension found for y and slot 1 the one for x. A name
                         // that matches no entry leaves its slot null, and string.Compare places

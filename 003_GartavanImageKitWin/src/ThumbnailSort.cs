@@ -41,5 +41,9 @@ namespace Gartavan.ImageKit.Win
         /// ディレクトリ＋拡張子順＋日付順
         /// </summary>
         DirFileExtDate = 8,
+        /// <summary>
+        /// 画像サイズ順
+        /// </summary>
+        Size = 9,
     }
 }

@@ -2,8 +2,6 @@ using System;
 using System.ComponentModel;
 using System.Drawing.Drawing2D;
 using System.Windows.Forms;
-using Gartavan.ImageKit.Common;
-using Gartavan.ImageKit.File;
 
 namespace Gartavan.ImageKit.Win
 {
@@ -18,7 +16,7 @@ namespace Gartavan.ImageKit.Win
             // Rejected here so that LicenseKey never dereferences a null type.
             if (type == null)
             {
-                throw new NullReferenceException(ResourceStrings.ResourceTextAt476());
+                throw new NullReferenceException(ResourceStrings.ResourceTextAt476() as string);
             }
             this.licensedType = type;
         }

@@ -2,8 +2,6 @@ using System;
 using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Windows.Forms;
-using Gartavan.ImageKit.Common;
-using Gartavan.ImageKit.File;
 
 namespace Gartavan.ImageKit.Win
 {
