@@ -51,7 +51,7 @@ Partial Class frmTiffAppend
         Me.ControlBox = False
         Me.Controls.Add(Me.IK)
         Me.Controls.Add(Me.prgStatus)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Name = "frmTiffAppend"
         Me.ShowIcon = False
         Me.ShowInTaskbar = False

@@ -6,7 +6,7 @@ namespace Gartavan.ImageKit
     public enum LoadFileType
     {
         /// <summary>
-        /// Reads the header of page LoadPage and decodes that page.
+        /// Reads the page count and the header of page LoadPage, and decodes that page.
         /// </summary>
         LF_NORMAL = 0,
         /// <summary>
