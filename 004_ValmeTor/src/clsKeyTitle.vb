@@ -23,6 +23,9 @@ Public Class clsKeyTitle
         TYPE_CHKBOX = 7
         TYPE_TODAY = 8
         TYPE_FILENAME = 9
+        RadioButton = 10
+        ProhibitedCHINESE = 11
+        EXCEL_TIFF = 12
     End Enum
 
 End Class

@@ -12,5 +12,6 @@ Public Class clsThumbnailImage
         None = 0
         Tif = 1
         Pdf = 2
+        NextTiff = 3
     End Enum
 End Class

@@ -108,4 +108,53 @@ Public Class frmActivate
             MsgBox(ex.Message, MsgBoxStyle.Critical, Me.Text)
         End Try
     End Sub
+
+    ' The applied password is kept in the user's registry settings of this program.
+    Private Const strRegSection As String = "License"
+    Private Const strRegKey As String = "Password"
+
+    ''' <summary>このパソコンの使用ID（マシン名とユーザー名から作る）</summary>
+    Private Function GetPcId() As String
+        Dim bytes As Byte() = System.Text.Encoding.UTF8.GetBytes(Environment.MachineName & "\" & Environment.UserName)
+        Using sha As System.Security.Cryptography.SHA256 = System.Security.Cryptography.SHA256.Create()
+            Return BitConverter.ToString(sha.ComputeHash(bytes), 0, 8).Replace("-", "")
+        End Using
+    End Function
+
+    ''' <summary>パスワードを確認して保存する。不正なときは False と strMsg</summary>
+    Private Function SetPassword(ByVal strPassword As String, ByRef strMsg As String) As Boolean
+        Try
+            Dim pwdProtect As New Gartavan.ProtectKit.Win.PasswordProtect()
+            If pwdProtect.CheckPassword(strPassword) = False Then
+                strMsg = "パスワードが正しくありません。"
+                Return False
+            End If
+            SaveSetting(Application.ProductName, strRegSection, strRegKey, strPassword)
+            Return True
+        Catch ex As Exception
+            strMsg = ex.Message
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>保存されているパスワード（なければ空文字）</summary>
+    Friend Shared Function GetPassword() As String
+        Return GetSetting(Application.ProductName, strRegSection, strRegKey, "")
+    End Function
+
+    ''' <summary>保存されているパスワードを削除する</summary>
+    Private Function ClearPassword(ByRef strMsg As String) As Boolean
+        Try
+            DeleteSetting(Application.ProductName, strRegSection, strRegKey)
+            Return True
+        Catch ex As Exception
+            strMsg = ex.Message
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>ライセンスの変更後、プログラムを終了する</summary>
+    Private Sub ExitFunction()
+        Application.Exit()
+    End Sub
 End Class

@@ -132,7 +132,7 @@ Public Class frmNamePatternEdit
                 Select Case i
                     Case clsKeyTitle.numDataType.TYPE_TODAY
                         strTypeName = "日付型"
-                    Case clsKeyTitle.numDataType.TYPE_TODAYTIME
+                    Case clsKeyTitle.numDataType.TYPE_DATETIME
                         strTypeName = "日時型"
                     Case clsKeyTitle.numDataType.TYPE_NUMBER
                         strTypeName = "数値型"
@@ -140,7 +140,7 @@ Public Class frmNamePatternEdit
                         strTypeName = "文字列型"
                     Case clsKeyTitle.numDataType.TYPE_STRINGIMEOFF
                         strTypeName = "文字列型(IMEオフ)"
-                    Case clsKeyTitle.numDataType.TYPE_TRUEFALSE
+                    Case clsKeyTitle.numDataType.TYPE_YESNO
                         strTypeName = "YES/NO型"
                     Case clsKeyTitle.numDataType.TYPE_LIST
                         strTypeName = "リスト型"
@@ -436,7 +436,7 @@ Public Class frmNamePatternEdit
                 ' Date, date-time and yes/no take no lengths. Number takes length and decimals,
                 ' and string takes length only. List and an unset type (-1) take neither.
                 Select Case numValue
-                    Case clsKeyTitle.numDataType.TYPE_TODAY, clsKeyTitle.numDataType.TYPE_TODAYTIME, clsKeyTitle.numDataType.TYPE_TRUEFALSE
+                    Case clsKeyTitle.numDataType.TYPE_TODAY, clsKeyTitle.numDataType.TYPE_DATETIME, clsKeyTitle.numDataType.TYPE_YESNO
                         If e.ColumnIndex = 4 OrElse e.ColumnIndex = 5 Then
                             e.Cancel = True
                         End If
@@ -482,7 +482,7 @@ Public Class frmNamePatternEdit
                 ' Changing the type clears the lengths the new type does not use, so stale values
                 ' are not saved with it.
                 Select Case CInt(grdTitle.Rows(e.RowIndex).Cells(3).Value)
-                    Case clsKeyTitle.numDataType.TYPE_TODAY, clsKeyTitle.numDataType.TYPE_TODAYTIME, clsKeyTitle.numDataType.TYPE_TRUEFALSE
+                    Case clsKeyTitle.numDataType.TYPE_TODAY, clsKeyTitle.numDataType.TYPE_DATETIME, clsKeyTitle.numDataType.TYPE_YESNO
                         grdTitle.Rows(e.RowIndex).Cells(4).Value = DBNull.Value
                         grdTitle.Rows(e.RowIndex).Cells(5).Value = DBNull.Value
                     Case clsKeyTitle.numDataType.TYPE_NUMBER
@@ -946,7 +946,7 @@ Public Class frmNamePatternEdit
                         If dicSample.ContainsKey("") Then
                             strPName &= dicSample("")
                         End If
-                    Case clsNamePattern.numType.Title
+                    Case clsNamePattern.numType.SelectedProperty
                         If dicSample.ContainsKey(nameitem.strProperty) Then
                             strPName &= dicSample(nameitem.strProperty)
                         End If

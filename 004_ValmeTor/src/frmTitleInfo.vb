@@ -104,9 +104,9 @@ Public Class frmTitleInfo
                         Caption = "文字列型(IMEオフ)"
                     Case clsKeyTitle.numDataType.TYPE_YESNO
                         Caption = "YES/NO型"
-                    Case clsKeyTitle.numDataType.TYPE_PRESET
+                    Case clsKeyTitle.numDataType.TYPE_LIST
                         Caption = "リスト型"
-                    Case clsKeyTitle.numDataType.TYPE_CHECKBOX
+                    Case clsKeyTitle.numDataType.TYPE_CHKBOX
                         Caption = "チェックボックス型"
                     Case clsKeyTitle.numDataType.TYPE_TODAY
                         Caption = "TODAY型"
@@ -961,7 +961,7 @@ Public Class frmTitleInfo
                             NamePatter = NamePatter & dicLength("")
                         End If
 
-                    Case clsNamePattern.numType.Prop
+                    Case clsNamePattern.numType.SelectedProperty
 
                         '項目名称が追加されたときはその文字列の長さで表示する
                         If dicLength.ContainsKey(Pattern.strProperty) Then

@@ -373,7 +373,7 @@ Partial Public Class frmWorkTiff
             Select Case lstKeyTitle(intActiveRow).intType
                 ' Checkbox rows open a dialog instead of the dropdown list. Cancel stops the grid
                 ' from showing its own list. The cell changes only when the dialog reports OK.
-                Case clsKeyTitle.numDataType.Checkbox
+                Case clsKeyTitle.numDataType.TYPE_CHKBOX
                     '項目タイトル
                     strTitle = grdWord.Rows(intActiveRow).Cells(0).Text
                     'チェックボックスのみ表示
@@ -448,7 +448,7 @@ Partial Public Class frmWorkTiff
                 Case clsKeyTitle.numDataType.RadioButton
                     Exit Select
 
-                Case clsKeyTitle.numDataType.EXCEL_TIFF, clsKeyTitle.numDataType.Checkbox
+                Case clsKeyTitle.numDataType.EXCEL_TIFF, clsKeyTitle.numDataType.TYPE_CHKBOX
                     Exit Select
 
                 Case Else
@@ -515,11 +515,11 @@ Partial Public Class frmWorkTiff
             ' FreeText opens the IME in Hiragana. FreeTextNoCHG and ProhibitedCHINESE start with
             ' the IME off. Every other type disables the IME.
             Select Case lstKeyTitle(intNowRow).intType
-                Case clsKeyTitle.numDataType.FreeText
+                Case clsKeyTitle.numDataType.TYPE_STRING
                     cmbWord.ImeMode = ImeMode.Hiragana
                     grdWord.ImeMode = ImeMode.Hiragana
 
-                Case clsKeyTitle.numDataType.FreeTextNoCHG, clsKeyTitle.numDataType.ProhibitedCHINESE
+                Case clsKeyTitle.numDataType.TYPE_STRINGIMEOFF, clsKeyTitle.numDataType.ProhibitedCHINESE
                     cmbWord.ImeMode = ImeMode.Off
                     grdWord.ImeMode = ImeMode.Off
 
@@ -531,7 +531,7 @@ Partial Public Class frmWorkTiff
                     cmbWord.ImeMode = ImeMode.Disable
                     grdWord.ImeMode = ImeMode.Disable
 
-                Case clsKeyTitle.numDataType.Checkbox
+                Case clsKeyTitle.numDataType.TYPE_CHKBOX
                     cmbWord.ImeMode = ImeMode.Disable
                     grdWord.ImeMode = ImeMode.Disable
 

@@ -53,7 +53,7 @@ Partial Public Class frmWorkTiff
                         Select Case lstKeyTitle(Index).intType
                             ' Today fields get no dropdown entries.
                             Case clsKeyTitle.numDataType.TYPE_TODAY
-                            Case clsKeyTitle.numDataType.TYPE_LISTINPUT, clsKeyTitle.numDataType.TYPE_COMBO
+                            Case clsKeyTitle.numDataType.TYPE_LIST
                                 If lstKeyTitle(Index).lstPreset IsNot Nothing Then
                                     For Each strPreset As String In lstKeyTitle(Index).lstPreset
                                         If strPreset.Trim <> "" Then

@@ -57,4 +57,21 @@ Partial Class frmWorkTiff
     Friend WithEvents DataColumn7 As System.Data.DataColumn
     Friend WithEvents DataColumn8 As System.Data.DataColumn
     Friend WithEvents cmbWord As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents AxImageKit1 As AxImageKit9Lib.AxImageKit
+    Friend WithEvents DataColumn9 As System.Data.DataColumn
+    Friend WithEvents DataTable5 As System.Data.DataTable
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel15 As System.Windows.Forms.Panel
+    Friend WithEvents btnAllFit As System.Windows.Forms.Button
+    Friend WithEvents btnPdfRotate90 As System.Windows.Forms.Button
+    Friend WithEvents btnPdfRotate180 As System.Windows.Forms.Button
+    Friend WithEvents btnPdfRotate270 As System.Windows.Forms.Button
+    Friend WithEvents optPdfCC As System.Windows.Forms.RadioButton
+    Friend WithEvents optPdfLB As System.Windows.Forms.RadioButton
+    Friend WithEvents optPdfLT As System.Windows.Forms.RadioButton
+    Friend WithEvents optPdfRB As System.Windows.Forms.RadioButton
+    Friend WithEvents optPdfRT As System.Windows.Forms.RadioButton
+    Friend WithEvents prgStatus As System.Windows.Forms.ProgressBar
+    Friend WithEvents tolGetCsv As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tolPatternEdit As System.Windows.Forms.ToolStripButton
 End Class

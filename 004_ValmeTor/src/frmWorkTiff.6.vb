@@ -85,7 +85,7 @@ Partial Public Class frmWorkTiff
                             ' dropped silently.
                             Select Case strPatterns(0)
                                 '空白以外、「番号」「西暦」「和暦」なら
-                                Case clsNamePattern.numType.TYPE_NUMBER, clsNamePattern.numType.TYPE_YEARA, clsNamePattern.numType.TYPE_YEARJ
+                                Case clsNamePattern.numType.SelectedProperty, clsNamePattern.numType.Separater, clsNamePattern.numType.AutoNumber
                                     Dim cls As New clsNamePattern
                                     cls.intType = strPatterns(0)
                                     '数値ならば桁数を設定する

@@ -20,7 +20,7 @@ Partial Public Class frmWorkTiff
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub tolPatternEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tolPatternEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tolPatternEdit.Click
 
         Try
             ' Opening, scanning, CSV reading, pattern editing and renaming first check ChkHasp.
@@ -393,7 +393,7 @@ Partial Public Class frmWorkTiff
                 ViewThumbnailList(Me, 160, 160, numListViewType.ThumbnailMedium)
             Case numListViewType.thumbnailSmall
                 ViewThumbnailList(Me, 80, 80, numListViewType.thumbnailSmall)
-            Case numListViewType.fileList
+            Case numListViewType.List
                 ViewFileList(Me)
         End Select
     End Sub
@@ -515,7 +515,7 @@ Partial Public Class frmWorkTiff
                 Dim iImage As clsThumbnailImage = CType(iItem.Tag, clsThumbnailImage)
 
                 Select Case iImage.FileType
-                    Case clsThumbnailImage.numFileType.FirstTiff
+                    Case clsThumbnailImage.numFileType.Tif
                         intTif1 += 1
                     Case clsThumbnailImage.numFileType.NextTiff
                         intTif2 += 1
@@ -567,7 +567,7 @@ Partial Public Class frmWorkTiff
                 Dim iImage As clsThumbnailImage = CType(iItem.Tag, clsThumbnailImage)
 
                 Select Case iImage.FileType
-                    Case clsThumbnailImage.numFileType.FirstTiff
+                    Case clsThumbnailImage.numFileType.Tif
                         intTif1 += 1
                     Case clsThumbnailImage.numFileType.NextTiff
                         intTif2 += 1
@@ -762,6 +762,35 @@ Partial Public Class frmWorkTiff
             MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
         End Try
     End Sub
+#End Region
+
+#Region "ライセンスの確認"
+    ''' <summary>
+    ''' ライセンスの確認（ドングル、またはライセンス適用済みのパスワード）
+    ''' </summary>
+    ''' <returns>ライセンスがあるときTrue</returns>
+    ''' <remarks></remarks>
+    Private Function ChkHasp() As Boolean
+
+        Try
+            Dim haspKey As New Hasp.Hasp(HaspFeature.Default)
+            bolDongleStatus = (haspKey.Login(strVendorCode) = HaspStatus.StatusOk)
+            If bolDongleStatus = True Then
+                haspKey.Logout()
+                Return True
+            End If
+
+            ' Without the dongle, a password applied in frmActivate is checked instead.
+            Dim strPass As String = frmActivate.GetPassword()
+            If strPass <> "" AndAlso ImageEntryFunc.CheckPassword(strPass) = True Then Return True
+
+            MsgBox("ライセンスが見つかりません。", MsgBoxStyle.Exclamation, Application.ProductName)
+            Return False
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
+            Return False
+        End Try
+    End Function
 #End Region
 
 End Class

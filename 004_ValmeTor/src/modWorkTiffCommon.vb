@@ -378,7 +378,7 @@ Module modWorkTiffCommon
                     Dim strValue As String = line.Substring(TYPE_NAMEPATTERNDEF.Length)
 
                     '文字列分割
-                    Dim astrValueList() As String = strValue.Split(",", 4)
+                    Dim astrValueList() As String = strValue.Split(New Char() {","c}, 4)
 
                     ' The split limit of 4 keeps any further commas in the last field, so the
                     ' separator may contain commas. A line with fewer than four fields is dropped.
@@ -492,7 +492,7 @@ Module modWorkTiffCommon
 
                     Else
                         '通常のタイトル定義
-                        Dim strValue() As String = line.Split(",", 3)
+                        Dim strValue() As String = line.Split(New Char() {","c}, 3)
 
                         ' The limit of 3 leaves commas inside the title, so "TYPE_STRING,20,A,B"
                         ' gives the title "A,B". A line with fewer than three fields is skipped.
@@ -532,7 +532,7 @@ Module modWorkTiffCommon
                             datNewTitle.bolNecessary = strValue(0).Trim.EndsWith(TYPE_NECESURY)
 
                             'データ長
-                            Dim strValueLength() As String = strValue(1).Trim.Split(".", 2)
+                            Dim strValueLength() As String = strValue(1).Trim.Split(New Char() {"."c}, 2)
 
                             ' "8.2" gives intLength1 8 and intLength2 2, and "20" gives 20 and 0.
                             ' A non-numeric part becomes 0.
@@ -637,7 +637,7 @@ Module modWorkTiffCommon
             ' 4.
             For Each datPattern As clsNamePattern In lstNamePattern
                 Dim strPattern As String = TYPE_NAMEPATTERNDEF
-                strPattern &= datPattern.intType.ToString
+                strPattern &= CInt(datPattern.intType).ToString
                 strPattern &= "," & datPattern.intNumberLength.ToString
                 strPattern &= "," & datPattern.strProperty
                 strPattern &= "," & datPattern.strSeparater

@@ -310,7 +310,7 @@ Module modWorkTiffImageView
             frmTarget.Ik9Edit.Display(objNowDisplayMode)
 
             ' DefaultButton2 makes No the default, so pressing Enter discards the edit.
-            If MsgBox("ごみ取りをしました。保存しますか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Application.ProductName) = MsgBoxResult.Yes Then
+            If MsgBox("ごみ取りをしました。保存しますか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, Application.ProductName) = MsgBoxResult.Yes Then
                 frmTarget.Ik9Edit.File.SaveFile(CType(11, ImageKit9Lib.SaveFileConstants), 0) '下書き保存
                 ' ページ更新
                 PageRefresh(frmTarget, intNowPage - 1)
@@ -414,7 +414,7 @@ Module modWorkTiffImageView
             frmTarget.Ik9Edit.Display(objNowDisplayMode)
 
             If bolSaveMsg Then
-                If MsgBox("画像を保存しますか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Application.ProductName) = MsgBoxResult.No Then
+                If MsgBox("画像を保存しますか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, Application.ProductName) = MsgBoxResult.No Then
                     ' ページ更新
                     PageRefresh(frmTarget, intNowPage - 1)
                     ' ファイル更新

@@ -1,0 +1,71 @@
+''' <summary>
+''' 個別出力先フォルダの選択
+''' </summary>
+''' <remarks>
+''' Sets strEachSubFolderPath to a folder under the output path (OutPath itself when the name is
+''' left empty) and the output settings the export reads, and closes with OK; cancel leaves them
+''' as they were.
+''' </remarks>
+Public Class frmOutEach
+
+    ''' <summary>
+    ''' 初期化
+    ''' </summary>
+    ''' <param name="bolTif">TIFFファイルの一覧のとき、True（PDFに変換して出力できる）</param>
+    Public Sub New(ByVal bolTif As Boolean)
+        InitializeComponent()
+
+        ' Only TIFF files can be joined into a PDF, so the choice is offered for them alone.
+        chkPdf.Checked = False
+        chkPdf.Enabled = bolTif
+
+    End Sub
+
+    Private Sub frmOutEach_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            lblOutPath.Text = My.Settings.OutPath
+            cmbFolder.Items.Clear()
+            For Each strFolder As String In IO.Directory.GetDirectories(My.Settings.OutPath)
+                cmbFolder.Items.Add(IO.Path.GetFileName(strFolder))
+            Next
+
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Me.Text)
+        End Try
+    End Sub
+
+    '決定
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        Try
+            Dim strPath As String = My.Settings.OutPath
+            Dim strFolder As String = cmbFolder.Text.Trim
+
+            ' A name not yet under the output path is created as a new folder.
+            If strFolder <> "" Then
+                Dim strMsg As String = ""
+                If CheckFileName(strFolder, lblFolder.Text, strMsg) = False Then
+                    MsgBox(strMsg, MsgBoxStyle.Information, Me.Text)
+                    cmbFolder.Focus()
+                    Exit Sub
+                End If
+                strPath = strPath & "\" & strFolder
+                If Not IO.Directory.Exists(strPath) Then
+                    IO.Directory.CreateDirectory(strPath)
+                End If
+            End If
+
+            '出力設定
+            encOut = System.Text.Encoding.GetEncoding("shift_jis")
+            bolOutPgVersion = My.Settings.OutCsvFileVersion
+            bolOutExtention = My.Settings.FileNameWithExt
+            bolPdfConvert = chkPdf.Enabled AndAlso chkPdf.Checked
+
+            strEachSubFolderPath = strPath
+            Me.DialogResult = DialogResult.OK
+
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Me.Text)
+        End Try
+    End Sub
+
+End Class
