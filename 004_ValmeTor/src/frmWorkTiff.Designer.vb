@@ -989,7 +989,6 @@ Partial Class frmWorkTiff
         Me.numZoom.Name = "numZoom"
         Me.numZoom.Size = New System.Drawing.Size(44, 19)
         Me.numZoom.TabIndex = 11
-        Me.numZoom.Value = New Decimal(New Integer() {100, 0, 0, 0})
         '
         'lblZoom2
         '
@@ -1052,6 +1051,7 @@ Partial Class frmWorkTiff
         Me.barZoom.TickFrequency = 10
         Me.barZoom.TickStyle = System.Windows.Forms.TickStyle.None
         Me.barZoom.Value = 100
+        Me.numZoom.Value = New Decimal(New Integer() {100, 0, 0, 0})
         '
         'btnBefore
         '
@@ -1099,7 +1099,6 @@ Partial Class frmWorkTiff
         Me.tabTifPageView.Controls.Add(Me.lstThumbnail)
         Me.tabTifPageView.Controls.Add(Me.Panel6)
         Me.tabTifPageView.ForeColor = System.Drawing.Color.Black
-        Me.tabTifPageView.ImageKey = "(なし)"
         Me.tabTifPageView.Location = New System.Drawing.Point(4, 28)
         Me.tabTifPageView.Name = "tabTifPageView"
         Me.tabTifPageView.Padding = New System.Windows.Forms.Padding(3)
