@@ -85,6 +85,7 @@ Partial Public Class frmWorkTiff
             End If
             lstWorkTiffProperty(True)
             grdPropertyEnable(False)
+            SetBtnEnable(btnImageUpdate, False)
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
         End Try
