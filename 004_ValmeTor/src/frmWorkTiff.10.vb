@@ -204,4 +204,63 @@ Partial Public Class frmWorkTiff
     End Sub
 #End Region
 
+#Region "パンウィンドウ"
+    Private frmPan As Form = Nothing
+
+    ' パンウィンドウを開く／閉じる：編集画面の表示範囲をページ全体の縮図上に示す
+    Private Sub chkPan_CheckedChanged(sender As Object, e As EventArgs) Handles chkPan.CheckedChanged
+        Try
+            If chkPan.Checked Then
+                frmPan = New Form With {.Text = chkPan.Text, .FormBorderStyle = FormBorderStyle.FixedToolWindow, .ShowInTaskbar = False,
+                                        .StartPosition = FormStartPosition.Manual, .Location = New Point(intPanLeft, intPanTop),
+                                        .ClientSize = New Size(My.Settings.TifPanSize, My.Settings.TifPanSize)}
+                AddHandler frmPan.Paint, AddressOf frmPan_Paint
+                AddHandler frmPan.MouseDown, AddressOf frmPan_MouseDown
+                AddHandler frmPan.FormClosing, Sub() chkPan.Checked = False
+                AddOwnedForm(frmPan)
+                frmPan.Show()
+                timPan.Enabled = True
+            ElseIf frmPan IsNot Nothing Then
+                timPan.Enabled = False
+                intPanLeft = frmPan.Left
+                intPanTop = frmPan.Top
+                Dim frm As Form = frmPan
+                frmPan = Nothing
+                frm.Dispose()
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
+        End Try
+    End Sub
+
+    Private Sub timPan_Tick(sender As Object, e As EventArgs) Handles timPan.Tick
+        If frmPan IsNot Nothing Then frmPan.Invalidate()
+    End Sub
+
+    ' ページ全体に対する縮尺
+    Private Function PanRate() As Double
+        If Ik9Edit.ImageWidth = 0 OrElse Ik9Edit.ImageHeight = 0 Then Return 0
+        Return Math.Min(frmPan.ClientSize.Width / Ik9Edit.ImageWidth, frmPan.ClientSize.Height / Ik9Edit.ImageHeight)
+    End Function
+
+    Private Sub frmPan_Paint(sender As Object, e As PaintEventArgs)
+        Dim dblRate As Double = PanRate()
+        If dblRate = 0 Then Return
+        e.Graphics.FillRectangle(Brushes.White, 0, 0, CInt(Ik9Edit.ImageWidth * dblRate), CInt(Ik9Edit.ImageHeight * dblRate))
+        Dim dblW As Double = Ik9Edit.Width / Ik9Edit.DispScaleX * dblRate
+        Dim dblH As Double = Ik9Edit.Height / Ik9Edit.DispScaleY * dblRate
+        e.Graphics.DrawRectangle(Pens.Red, CInt(Ik9Edit.DispCenterX * dblRate - dblW / 2), CInt(Ik9Edit.DispCenterY * dblRate - dblH / 2), CInt(dblW), CInt(dblH))
+    End Sub
+
+    ' クリックした位置を表示の中心にする
+    Private Sub frmPan_MouseDown(sender As Object, e As MouseEventArgs)
+        Dim dblRate As Double = PanRate()
+        If dblRate = 0 Then Return
+        Ik9Edit.DispCenterX = CInt(e.X / dblRate)
+        Ik9Edit.DispCenterY = CInt(e.Y / dblRate)
+        Ik9Edit.DisplayImage()
+        frmPan.Invalidate()
+    End Sub
+#End Region
+
 End Class
