@@ -296,7 +296,7 @@ Partial Public Class frmWorkTiff
         End Try
     End Sub
 
-    Private Sub optViewZoom_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optLeftBottom.CheckedChanged, optLeftTop.CheckedChanged, optRightTop.CheckedChanged, optRigthBottom.CheckedChanged
+    Private Sub optViewZoom_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optLeftBottom.CheckedChanged, optLeftTop.CheckedChanged, optRightTop.CheckedChanged, optRigthBottom.CheckedChanged, optFocusPoint.CheckedChanged, optCenter.CheckedChanged
         Try
             Dim dblScrX As Double = 0, dblScrY As Double = 0
 

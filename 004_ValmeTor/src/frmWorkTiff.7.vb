@@ -695,9 +695,11 @@ Partial Public Class frmWorkTiff
                 Dim index As Integer = iItem.Index
                 If index <= 0 Then Exit For
 
-                ' Rows are not moved. Their Text, SubItems(1), ImageKey and Tag are swapped, and
-                ' the selection is moved by hand. Any other column stays at its position.
+                ' Rows are not moved. Their Text, SubItems(1), ImageKey, Tag and Name (the
+                ' thumbnail key) are swapped, and the selection is moved by hand. Any other column
+                ' stays at its position.
                 Dim text = lstWorkTiff.Items(index - 1).Text
+                Dim strName = lstWorkTiff.Items(index - 1).Name
                 Dim twainNo = lstWorkTiff.Items(index - 1).SubItems(1).Text
                 Dim iKey = lstWorkTiff.Items(index - 1).ImageKey
                 Dim iTiff As clsThumbnailImage = CType(lstWorkTiff.Items(index - 1).Tag, clsThumbnailImage)
@@ -706,12 +708,14 @@ Partial Public Class frmWorkTiff
                 lstWorkTiff.Items(index - 1).SubItems(1).Text = iItem.SubItems(1).Text
                 lstWorkTiff.Items(index - 1).ImageKey = iItem.ImageKey
                 lstWorkTiff.Items(index - 1).Tag = iItem.Tag
+                lstWorkTiff.Items(index - 1).Name = iItem.Name
                 lstWorkTiff.Items(index - 1).Selected = True
 
                 lstWorkTiff.Items(index).Text = text
                 lstWorkTiff.Items(index).SubItems(1).Text = twainNo
                 lstWorkTiff.Items(index).ImageKey = iKey
                 lstWorkTiff.Items(index).Tag = iTiff
+                lstWorkTiff.Items(index).Name = strName
                 lstWorkTiff.Items(index).Selected = False
             Next
 
@@ -741,6 +745,7 @@ Partial Public Class frmWorkTiff
                 If index >= lstWorkTiff.Items.Count - 1 Then Exit For
 
                 Dim text = lstWorkTiff.Items(index + 1).Text
+                Dim strName = lstWorkTiff.Items(index + 1).Name
                 Dim twainNo = lstWorkTiff.Items(index + 1).SubItems(1).Text
                 Dim iKey = lstWorkTiff.Items(index + 1).ImageKey
                 Dim iTiff As clsThumbnailImage = CType(lstWorkTiff.Items(index + 1).Tag, clsThumbnailImage)
@@ -749,12 +754,14 @@ Partial Public Class frmWorkTiff
                 lstWorkTiff.Items(index + 1).SubItems(1).Text = iItem.SubItems(1).Text
                 lstWorkTiff.Items(index + 1).ImageKey = iItem.ImageKey
                 lstWorkTiff.Items(index + 1).Tag = iItem.Tag
+                lstWorkTiff.Items(index + 1).Name = iItem.Name
                 lstWorkTiff.Items(index + 1).Selected = True
 
                 lstWorkTiff.Items(index).Text = text
                 lstWorkTiff.Items(index).SubItems(1).Text = twainNo
                 lstWorkTiff.Items(index).ImageKey = iKey
                 lstWorkTiff.Items(index).Tag = iTiff
+                lstWorkTiff.Items(index).Name = strName
                 lstWorkTiff.Items(index).Selected = False
             Next
 
@@ -775,6 +782,8 @@ Partial Public Class frmWorkTiff
         Try
             Dim haspKey As New Hasp.Hasp(HaspFeature.Default)
             bolDongleStatus = (haspKey.Login(strVendorCode) = HaspStatus.StatusOk)
+            ' Without the dongle the activation button is offered.
+            tolActivate.Visible = Not bolDongleStatus
             If bolDongleStatus = True Then
                 haspKey.Logout()
                 Return True

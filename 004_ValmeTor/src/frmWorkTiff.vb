@@ -54,6 +54,13 @@ Partial Public Class frmWorkTiff
             strWorkRoot = strWorkFolder
             datUndo = New clsUndo(strWorkFolder)
 
+            '取り込むファイルの種類（TIF優先）の表示タブと目印
+            Dim bolPdf As Boolean = Not lstSupportFileType.Contains("TIF")
+            tabImage.Visible = Not bolPdf
+            lblTif.Visible = Not bolPdf
+            tabPdf.Visible = bolPdf
+            lblPdf.Visible = bolPdf
+
             'マルチページの目印（大256・中160・小80）
             Dim imgMark As Image = picLargeMulti.Image
             imgMultiLargeMark = New Bitmap(imgMark)
@@ -85,6 +92,12 @@ Partial Public Class frmWorkTiff
             End If
             lstWorkTiffProperty(True)
             grdPropertyEnable(False)
+
+            '出力ボタン（設定の出力方法による）
+            btnOut.Visible = (My.Settings.OutKobetsuSelect = 2)
+            btnEntry.Visible = (My.Settings.OutKobetsuSelect <> 2)
+            tolGetCsvList.Visible = (My.Settings.OutKobetsuSelect = 1 OrElse My.Settings.OutKobetsuSelect = 2)
+            tolGetCsvOne.Visible = (My.Settings.OutKobetsuSelect = 1 OrElse My.Settings.OutKobetsuSelect = 2)
             SetBtnEnable(btnImageUpdate, False)
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
