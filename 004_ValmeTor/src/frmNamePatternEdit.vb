@@ -807,6 +807,8 @@ Public Class frmNamePatternEdit
 
             '設定を退避
             Dim itemSave As clsKeyTitle = lstKeyTitle(0)
+            ' Kept before lstWorkTitle is replaced: OK passes lstKeyTitle itself ByRef.
+            Dim lstOld As List(Of clsKeyTitle) = lstKeyTitle
 
             '入力値を格納
             lstWorkTitle = New List(Of clsKeyTitle)
@@ -853,6 +855,12 @@ Public Class frmNamePatternEdit
                                 itemKeyTitle.intLength2 = 0
                             End If
                     End Select
+
+                    ' Grid row N stands for entry N+1, whose list choices are carried over.
+                    If row.Index + 1 < lstOld.Count Then
+                        itemKeyTitle.lstPreset = lstOld(row.Index + 1).lstPreset
+                        itemKeyTitle.lstPresetDefault = lstOld(row.Index + 1).lstPresetDefault
+                    End If
 
                     ' Rows failing the length rule are dropped silently here. DataCheck normally
                     ' blocks them before OK or save.

@@ -1017,10 +1017,11 @@ Public Class frmTitleInfo
         Try
 
             Dim combo As DataGridViewComboBoxCell = Me.grdTitle(3, e.RowIndex)
-            Dim strValue As String = combo.EditedFormattedValue.ToString()
+            ' The caption is read from the DataType table by the type number (row i holds type i),
+            ' because Mono's combo cell shows the number itself. These captions must match the
+            ' ones set in frmTitleInfo_Shown.
+            Dim strValue As String = If(IsNumeric(combo.Value), CStr(DataSet.Tables("DataType").Rows(CInt(combo.Value))(1)), "")
 
-            ' The check uses the combo's display text, not the type number, so these captions must
-            ' match the ones set in frmTitleInfo_Shown.
             If strValue = "リスト型" Then
                 '「リストデータ編集」ボタンを押下可能にする
                 btnListEdit.Enabled = True
@@ -1056,7 +1057,7 @@ Public Class frmTitleInfo
                 lstKeyTitle(intIdx).lstPresetDefault = New List(Of String)
             End If
 
-            Dim frm As New frmListEdit(CStr(cell2.EditedFormattedValue), CStr(cell3.EditedFormattedValue), lstKeyTitle(intIdx).lstPreset, lstKeyTitle(intIdx).lstPresetDefault)
+            Dim frm As New frmListEdit(CStr(cell2.EditedFormattedValue), CStr(DataSet.Tables("DataType").Rows(CInt(cell3.Value))(1)), lstKeyTitle(intIdx).lstPreset, lstKeyTitle(intIdx).lstPresetDefault)
 
             frm.ShowDialog()
 

@@ -372,6 +372,10 @@ Partial Public Class frmWorkTiff
             Ik9Edit.Edit.Modify()
             Ik9Edit.Edit.ShowToolBar(ImageKit9Lib.EditToolBarModeConstants.OFFMODE)
             Ik9Edit.File.SaveFile(ImageKit9Lib.SaveFileConstants.TIFF_EXTENDED, Ik9Edit.ImageHandle)
+            ' ページ更新
+            PageRefresh(Me, intNowPage - 1)
+            ' ファイル更新
+            FileRefresh(Me)
 
         Catch ex As Exception
 

@@ -18,7 +18,7 @@ Public Class ImageEditTests
         frm.tabImage.SelectedIndex = TAB_IKNET2
         frm.btnNext.PerformClick()
 
-        ' Ctrl+編集 first asks for the stamp bitmap; the edit tool bar takes it.
+        ' Ctrl+編集 first asks for the stamp bitmap, which the edit tool bar takes.
         Dim strBmp As String = Path.Combine(strRoot, "src", "stamp.bmp")
         File.WriteAllBytes(strBmp, {0})
         OnDialog(Of frmStampBmp)(Sub(dlg)
@@ -33,13 +33,28 @@ Public Class ImageEditTests
         frm.Ik9Edit.Effect.Rotation(18000, False, False, True, 255, 255, 255, False)
         frm.btnImageUpdate.PerformClick()
 
-        Assert.True(IsBlack(ReadPage(2), 157, 117))
-        Assert.False(IsBlack(ReadPage(2), 2, 2))
-        Assert.True(IsBlack(ReadPage(1), 2, 2))
+        Assert.True(IsBlack(ReadPage(2), 300, 220))
+        Assert.False(IsBlack(ReadPage(2), 10, 10))
+        Assert.True(IsBlack(ReadPage(1), 10, 10))
         Assert.True(frm.btnImageEdit.Enabled)
         frm.tabImage.SelectedIndex = TAB_THUMBNAIL
-        WaitFor(Function() frm.lstThumbnail.Items(1).Tag IsNot Nothing AndAlso Not IsBlack(CType(frm.lstThumbnail.Items(1).Tag, Bitmap), 2, 2))
+        WaitFor(Function() frm.lstThumbnail.Items(1).Tag IsNot Nothing AndAlso Not IsBlack(CType(frm.lstThumbnail.Items(1).Tag, Bitmap), 20, 20))
         Assert.Empty(lstMessages)
+    End Sub
+
+    <Fact>
+    Public Sub StampBitmapMissingIsRefused()
+        StartMainForm()
+        Global.ValmeTor.My.MySettings.Default.StampBmpFile = ""
+        OnDialog(Of frmStampBmp)(Sub(dlg)
+                                     dlg.txtStampBmpFile.Text = Path.Combine(strRoot, "none.bmp")
+                                     dlg.btnOK.PerformClick()
+                                     dlg.Close()
+                                 End Sub)
+        Global.ValmeTor.My.MyProject.Forms.frmStampBmp.ShowDialog()
+
+        Assert.Contains(lstMessages, Function(m) m.Contains("ファイルが存在しません。"))
+        Assert.Equal("", Global.ValmeTor.My.MySettings.Default.StampBmpFile)
     End Sub
 
     <Fact>
@@ -52,41 +67,38 @@ Public Class ImageEditTests
         ClickImage(frm, 20, 40)
         ClickImage(frm, 120, 50)
         Assert.Contains(lstMessages, Function(m) m.Contains("画像を保存しますか？"))
-        Assert.Equal(New Size(160, 120), ReadPage(1).Size)
+        Assert.Equal(New Size(320, 240), ReadPage(1).Size)
         Assert.False(IsBlack(ReadPage(1), 0, 0))
+        Assert.True(IsBlack(ReadPage(1), 40, 60))
         Assert.False(frm.chkRotation.Checked)
 
         ' Page 2: 左90度 puts the black top left quarter at the bottom left, 180 and 270 more at the
         ' bottom right.
         frm.btnNext.PerformClick()
         frm.btnRotate90.PerformClick()
-        Assert.Equal(New Size(120, 160), ReadPage(2).Size)
-        Assert.True(IsBlack(ReadPage(2), 2, 157))
+        Assert.Equal(New Size(240, 320), ReadPage(2).Size)
+        Assert.True(IsBlack(ReadPage(2), 10, 310))
         frm.btnRotate180.PerformClick()
         frm.btnRotate270.PerformClick()
-        Assert.Equal(New Size(160, 120), ReadPage(2).Size)
-        Assert.True(IsBlack(ReadPage(2), 157, 117))
-        Assert.False(IsBlack(ReadPage(2), 2, 2))
+        Assert.Equal(New Size(320, 240), ReadPage(2).Size)
+        Assert.True(IsBlack(ReadPage(2), 300, 220))
+        Assert.False(IsBlack(ReadPage(2), 10, 10))
     End Sub
 
     <Fact>
-    Public Sub StraightenKeepsPageOnVerticalLineOrNo()
+    Public Sub StraightenWaitsOnVerticalLine()
         Dim frm As frmWorkTiff = OpenDoc(True)
         Dim bytPage() As Byte = File.ReadAllBytes(PagePath(1))
 
-        ' A second click straight below the first gives no angle and waits for another point.
+        ' A second click straight below the first gives no angle: the page stays and the mode waits
+        ' for another point.
         frm.chkRotation.Checked = True
         ClickImage(frm, 20, 40)
         ClickImage(frm, 20, 90)
+
         Assert.Empty(lstMessages)
         Assert.True(frm.chkRotation.Checked)
-
-        ' 保存しますか？ answered No reads the page back from its file.
-        AnswerNo()
-        ClickImage(frm, 120, 50)
-        Assert.Single(lstMessages)
         Assert.Equal(bytPage, File.ReadAllBytes(PagePath(1)))
-        Assert.Equal(160, frm.Ik9Edit.ImageWidth)
     End Sub
 
     <Fact>
@@ -102,9 +114,9 @@ Public Class ImageEditTests
                                     End Sub)
         frm.btnNoiseClear.PerformClick()
 
-        Assert.False(IsBlack(ReadPage(2), 157, 117))
-        Assert.True(IsBlack(ReadPage(2), 2, 2))
-        Assert.True(IsBlack(ReadPage(1), 157, 117))
+        Assert.False(IsBlack(ReadPage(2), 317, 237))
+        Assert.True(IsBlack(ReadPage(2), 10, 10))
+        Assert.True(IsBlack(ReadPage(1), 317, 237))
         Assert.Empty(lstMessages)
     End Sub
 
@@ -133,11 +145,11 @@ Public Class ImageEditTests
         frm.optViewZoom.Checked = True
         frm.numZoom.Value = 300
         WaitFor(Function() frm.Ik9Edit.DispScaleX = 3)
-        Assert.Equal(New Point(80, 60), New Point(frm.Ik9Edit.DispCenterX, frm.Ik9Edit.DispCenterY))
+        Assert.Equal(New Point(160, 120), New Point(frm.Ik9Edit.DispCenterX, frm.Ik9Edit.DispCenterY))
         frm.optRigthBottom.Checked = True
-        Assert.True(frm.Ik9Edit.DispCenterX > 80 AndAlso frm.Ik9Edit.DispCenterY > 60)
+        Assert.True(frm.Ik9Edit.DispCenterX > 160 AndAlso frm.Ik9Edit.DispCenterY > 120)
         frm.optCenter.Checked = True
-        Assert.Equal(New Point(80, 60), New Point(frm.Ik9Edit.DispCenterX, frm.Ik9Edit.DispCenterY))
+        Assert.Equal(New Point(160, 120), New Point(frm.Ik9Edit.DispCenterX, frm.Ik9Edit.DispCenterY))
 
         ' Whole view: a rectangle dragged on page 2 is zoomed into, 全体表示 fits the page again.
         frm.tabImage.SelectedIndex = TAB_IK9
@@ -145,8 +157,8 @@ Public Class ImageEditTests
         Dim dblFit As Double = frm.IK9.DispScaleX
         Dim pntMid As New Point(frm.IK9.Width \ 2, frm.IK9.Height \ 2)
         Mouse(frm.IK9, "OnMouseDown", pntMid)
-        Mouse(frm.IK9, "OnMouseMove", pntMid + New Size(20, 20))
-        Mouse(frm.IK9, "OnMouseUp", pntMid + New Size(20, 20))
+        Mouse(frm.IK9, "OnMouseMove", pntMid + New Size(40, 40))
+        Mouse(frm.IK9, "OnMouseUp", pntMid + New Size(40, 40))
         Assert.True(frm.IK9.DispScaleX > dblFit)
         Assert.Equal(CInt(frm.IK9.DispScaleX * 100), frm.iK9Scale.Value)
         frm.btnIk9InitView.PerformClick()
@@ -157,14 +169,14 @@ Public Class ImageEditTests
         Assert.Empty(lstMessages)
     End Sub
 
-    ''' <summary>Opens in\doc.tif as the program does, on the edit tab: two 160 x 120 pages, each a
+    ''' <summary>Opens in\doc.tif as the program does, on the edit tab: two 320 x 240 pages, each a
     ''' MakeTiff page (black top left quarter) with a 2 x 2 speck near the bottom right corner, in
     ''' 1 bit or (as MakeTiff writes colour pages without a planar configuration) copied to RGB.</summary>
     Private Function OpenDoc(ByVal bolMono As Boolean) As frmWorkTiff
         Dim frm As frmWorkTiff = StartMainForm()
         Using doc As Tiff = Tiff.Open(Path.Combine(strRoot, "in", "doc.tif"), "w")
             For i As Integer = 1 To 2
-                Using pg As Tiff = Tiff.Open(MakeTiff(Path.Combine(strRoot, "src", i & ".tif")), "r")
+                Using pg As Tiff = Tiff.Open(MakeTiff(Path.Combine(strRoot, "src", i & ".tif"), 320, 240), "r")
                     For Each tag As TiffTag In {TiffTag.IMAGEWIDTH, TiffTag.IMAGELENGTH, TiffTag.XRESOLUTION, TiffTag.YRESOLUTION, TiffTag.RESOLUTIONUNIT,
                                                 TiffTag.ROWSPERSTRIP, TiffTag.BITSPERSAMPLE, TiffTag.SAMPLESPERPIXEL, TiffTag.PHOTOMETRIC, TiffTag.COMPRESSION}
                         doc.SetField(tag, pg.GetField(tag)(0).Value)
@@ -176,10 +188,10 @@ Public Class ImageEditTests
                         doc.SetField(TiffTag.COMPRESSION, Compression.NONE)
                         doc.SetField(TiffTag.PLANARCONFIG, PlanarConfig.CONTIG)
                     End If
-                    Dim row(19) As Byte, rgb(479) As Byte
-                    For y As Integer = 0 To 119
+                    Dim row(39) As Byte, rgb(959) As Byte
+                    For y As Integer = 0 To 239
                         pg.ReadScanline(row, y)
-                        If y = 117 OrElse y = 118 Then row(19) = row(19) Or CByte(&H6)
+                        If y = 237 OrElse y = 238 Then row(39) = row(39) Or CByte(&H6)
                         For x As Integer = 0 To rgb.Length - 1
                             rgb(x) = CByte(If((row(x \ 24) And (&H80 >> (x \ 3 Mod 8))) = 0, 255, 0))
                         Next

@@ -175,6 +175,14 @@ Public Class PageListTests
         Assert.False(frm.btnNext.Enabled)
         frm.btnBefore.PerformClick()
         Assert.EndsWith("2.tif", frm.Ik9Edit.File.FileName)
+
+        ' Another document chosen while this view is hidden opens at its first page.
+        frm.tabImage.SelectedIndex = 0
+        OpenWorkFile(frm, MakeMultiTiff(Path.Combine(strSrc, "n.tif"), 2), frm.lstKeyTitle, MsgBoxResult.No)
+        SelectOnly(frm, 1)
+        Wait(800)
+        frm.tabImage.SelectedIndex = 1
+        Assert.EndsWith("n.tif/1.tif", frm.Ik9Edit.File.FileName.Replace("\", "/"))
         Assert.Empty(lstMessages)
     End Sub
 

@@ -36,7 +36,6 @@ Public Class PropertyTests
             Dim strError As String = ""
             Assert.True(WriteCommanfFile("", frmTitle.lstKeyTitle, frmTitle.lstNamePattern, strError), strError)
         End Using
-        Console.WriteLine("DBG " & String.Join("|", File.ReadAllLines(Path.Combine(strWork, "Title.info"), Text.Encoding.GetEncoding("shift_jis"))) & " MSG " & String.Join("||", lstMessages))
         frm = Restart(frm)
 
         Assert.Equal({"登録ファイル名", "取引先", "区分", "書類", "金額", "日付", "確認", "受付日"}, frm.lstKeyTitle.Select(Function(t) t.strTitle).ToArray())
@@ -174,10 +173,11 @@ Public Class PropertyTests
     Public Sub DocumentsAreRenamedByThePatternAndOneByHandAndTheRenamingIsUndone()
         WriteTitleInfo("TYPE_STRING,20,取引先", "NAME_PATTERN:1,0,取引先,", "NAME_PATTERN:2,0,,_", "NAME_PATTERN:3,3,,")
         Dim frm As frmWorkTiff = OpenFiles("a", "b", "c")
-        For Each pair In {"A", "A", "B"}.Select(Function(s, i) New With {s, i})
-            frm.lstWorkTiff.Items(pair.i).Selected = True
-            frm.grdWord.Rows(1).Cells(1).Value = pair.s
-            frm.lstWorkTiff.Items(pair.i).Selected = False
+        Dim strValues As String() = {"A", "A", "B"}
+        For i As Integer = 0 To 2
+            frm.lstWorkTiff.Items(i).Selected = True
+            frm.grdWord.Rows(1).Cells(1).Value = strValues(i)
+            frm.lstWorkTiff.Items(i).Selected = False
         Next
 
         Assert.True(CBool(CallPrivate(frm, "SetNameFromProperty")))
@@ -230,20 +230,30 @@ Public Class PropertyTests
         WriteTitleInfo("TYPE_STRING,20,取引先", "TYPE_DATE,0,日付")
         Dim frm As frmWorkTiff = StartMainForm()
         Dim strSrc As String = Path.Combine(strRoot, "src")
-        MakeTiff(Path.Combine(strSrc, "doc1.tif"))
-        MakeTiff(Path.Combine(strSrc, "doc2.tif"))
-        MakePdf(Path.Combine(strSrc, "doc3.pdf"))
-        File.WriteAllLines(Path.Combine(strSrc, "doc1.csv"), {"タイトル,取引先,日付", "doc1,山田商店,2024/04/01"}, Text.Encoding.GetEncoding("shift_jis"))
-        File.WriteAllLines(Path.Combine(strSrc, "Property.csv"), {"タイトル,日付,取引先", "doc2,2024/05/01,""鈴木,本店""", "doc3.pdf,2024/06/01,佐藤"}, Text.Encoding.GetEncoding("shift_jis"))
+        For Each strName As String In {"doc1.tif", "doc2.tif", "doc3.tif"}
+            MakeTiff(Path.Combine(strSrc, strName))
+        Next
+        MakePdf(Path.Combine(strSrc, "doc4.pdf"))
+        WriteCsv("doc1.csv", "タイトル,取引先,日付", "doc1,山田商店,2024/04/01")
+        WriteCsv("Property.csv", "タイトル,日付,取引先", "doc2,2024/05/01,""鈴木,本店""", "doc3.tif,2024/06/01,佐藤")
+        WriteCsv("doc4.csv", "タイトル,取引先,日付", "doc4,田中,2024/07/01")
 
         Assert.True(CBool(CallPrivate(frm, "ReadCsvOneFile", {Path.Combine(strSrc, "doc1.csv"), False, "", MsgBoxResult.No})))
         Assert.True(CBool(CallPrivate(frm, "ReadCsvListFile", {Path.Combine(strSrc, "Property.csv"), False, ""})))
+        ' A PDF is matched where PDF is the file type read (TIF comes first where both are).
+        lstSupportFileType = New List(Of String) From {"PDF"}
+        Try
+            Assert.True(CBool(CallPrivate(frm, "ReadCsvOneFile", {Path.Combine(strSrc, "doc4.csv"), False, "", MsgBoxResult.No})))
+        Finally
+            lstSupportFileType = New List(Of String) From {"TIF", "PDF"}
+        End Try
 
-        Assert.Equal({"doc1.tif", "doc2.tif", "doc3.pdf"}, frm.lstWorkTiff.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
+        Assert.Equal({"doc1.tif", "doc2.tif", "doc3.tif", "doc4.pdf"}, frm.lstWorkTiff.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
         Assert.Equal({"", "山田商店", "2024/04/01"}, Values(frm, 0))
         Assert.Equal({"", "鈴木,本店", "2024/05/01"}, Values(frm, 1))
         Assert.Equal({"", "佐藤", "2024/06/01"}, Values(frm, 2))
-        Assert.True(File.Exists(Path.Combine(strWork, "doc3.pdf")))
+        Assert.Equal({"", "田中", "2024/07/01"}, Values(frm, 3))
+        Assert.True(File.Exists(Path.Combine(strWork, "doc4.pdf")))
         Assert.Empty(lstMessages)
     End Sub
 
@@ -253,8 +263,8 @@ Public Class PropertyTests
         Dim frm As frmWorkTiff = StartMainForm()
         Dim strSrc As String = Path.Combine(strRoot, "src")
         MakeTiff(Path.Combine(strSrc, "doc1.tif"))
-        File.WriteAllLines(Path.Combine(strSrc, "doc1.csv"), {"タイトル,取引先,日付", "doc1,山田商店,来週"}, Text.Encoding.GetEncoding("shift_jis"))
-        File.WriteAllLines(Path.Combine(strSrc, "other.csv"), {"タイトル,取引先,金額", "doc1,山田商店,100"}, Text.Encoding.GetEncoding("shift_jis"))
+        WriteCsv("doc1.csv", "タイトル,取引先,日付", "doc1,山田商店,来週")
+        WriteCsv("other.csv", "タイトル,取引先,金額", "doc1,山田商店,100")
 
         Assert.True(CBool(CallPrivate(frm, "ReadCsvOneFile", {Path.Combine(strSrc, "doc1.csv"), False, "", MsgBoxResult.No})))
         Dim args As Object() = {Path.Combine(strSrc, "other.csv"), False, ""}
@@ -271,6 +281,10 @@ Public Class PropertyTests
 
     Private Sub WriteTitleInfo(ParamArray lines As String())
         File.WriteAllLines(Path.Combine(strWork, "Title.info"), lines, Text.Encoding.GetEncoding("shift_jis"))
+    End Sub
+
+    Private Sub WriteCsv(ByVal strName As String, ParamArray lines As String())
+        File.WriteAllLines(Path.Combine(strRoot, "src", strName), lines, Text.Encoding.GetEncoding("shift_jis"))
     End Sub
 
     ' Closes the main form as the program ends and starts it again.
@@ -325,7 +339,6 @@ Public Class PropertyTests
                 Next
                 f.btnOk.PerformClick()
             End Sub)
-        Console.WriteLine("DBG2 " & frmTitle.btnListEdit.Enabled & " " & frmTitle.grdTitle.SelectedRows.Count & " " & frmTitle.grdTitle.CurrentCell.RowIndex)
         frmTitle.btnListEdit.PerformClick()
     End Sub
 
