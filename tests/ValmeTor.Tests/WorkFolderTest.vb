@@ -36,6 +36,9 @@ Public MustInherit Class WorkFolderTest
     Public Sub Dispose() Implements IDisposable.Dispose
         timAnswer.Stop()
         For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            For Each frmOwned As Form In frm.OwnedForms
+                frmOwned.Dispose()
+            Next
             frm.Dispose()
         Next
         Global.ValmeTor.My.MyProject.Forms.frmWorkTiff = Nothing
