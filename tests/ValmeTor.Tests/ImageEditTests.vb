@@ -21,11 +21,7 @@ Public Class ImageEditTests
         ' Ctrl+編集 first asks for the stamp bitmap, which the edit tool bar takes.
         Dim strBmp As String = Path.Combine(strRoot, "src", "stamp.bmp")
         File.WriteAllBytes(strBmp, {0})
-        OnDialog(Of frmStampBmp)(Sub(dlg)
-                                     dlg.txtStampBmpFile.Text = strBmp
-                                     dlg.btnOK.PerformClick()
-                                 End Sub)
-        Global.ValmeTor.My.MyProject.Forms.frmStampBmp.ShowDialog()
+        ChooseStamp(strBmp)
         frm.btnImageEdit.PerformClick()
         Assert.Equal(strBmp, frm.Ik9Edit.Edit.StampBmpFile)
 
@@ -46,12 +42,7 @@ Public Class ImageEditTests
     Public Sub StampBitmapMissingIsRefused()
         StartMainForm()
         Global.ValmeTor.My.MySettings.Default.StampBmpFile = ""
-        OnDialog(Of frmStampBmp)(Sub(dlg)
-                                     dlg.txtStampBmpFile.Text = Path.Combine(strRoot, "none.bmp")
-                                     dlg.btnOK.PerformClick()
-                                     dlg.Close()
-                                 End Sub)
-        Global.ValmeTor.My.MyProject.Forms.frmStampBmp.ShowDialog()
+        ChooseStamp(Path.Combine(strRoot, "none.bmp"))
 
         Assert.Contains(lstMessages, Function(m) m.Contains("ファイルが存在しません。"))
         Assert.Equal("", Global.ValmeTor.My.MySettings.Default.StampBmpFile)
@@ -174,6 +165,9 @@ Public Class ImageEditTests
     ''' 1 bit or (as MakeTiff writes colour pages without a planar configuration) copied to RGB.</summary>
     Private Function OpenDoc(ByVal bolMono As Boolean) As frmWorkTiff
         Dim frm As frmWorkTiff = StartMainForm()
+        ' Loading the form sets the zoom box, whose timer refreshes the edit view once: it runs
+        ' here, before a page is open, not in the middle of a job.
+        WaitFor(Function() Not frm.TimerIKEdit.Enabled)
         Using doc As Tiff = Tiff.Open(Path.Combine(strRoot, "in", "doc.tif"), "w")
             For i As Integer = 1 To 2
                 Using pg As Tiff = Tiff.Open(MakeTiff(Path.Combine(strRoot, "src", i & ".tif"), 320, 240), "r")
@@ -232,6 +226,18 @@ Public Class ImageEditTests
     ''' <summary>A left mouse action on a control at a client point.</summary>
     Private Shared Sub Mouse(ByVal ctl As Control, ByVal strOn As String, ByVal pnt As Point)
         GetType(Control).GetMethod(strOn, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New MouseEventArgs(MouseButtons.Left, 1, pnt.X, pnt.Y, 0)})
+    End Sub
+
+    ''' <summary>Chooses the stamp bitmap in frmStampBmp, shown as Ctrl+編集 shows it. The dialog is
+    ''' disposed after: left to the finalizer, its text box fails there under Mono.</summary>
+    Private Shared Sub ChooseStamp(ByVal strFile As String)
+        OnDialog(Of frmStampBmp)(Sub(dlg)
+                                     dlg.txtStampBmpFile.Text = strFile
+                                     dlg.btnOK.PerformClick()
+                                     dlg.Close()
+                                 End Sub)
+        Global.ValmeTor.My.MyProject.Forms.frmStampBmp.ShowDialog()
+        Global.ValmeTor.My.MyProject.Forms.frmStampBmp = Nothing
     End Sub
 
     ''' <summary>Runs act on the next dialog of type T shown (a modal dialog blocks the test).</summary>
