@@ -11,7 +11,6 @@ Public MustInherit Class WorkFolderTest
     Protected ReadOnly strRoot As String = Path.Combine(Path.GetTempPath(), "ValmeTorTests_" & Guid.NewGuid().ToString("N"))
     Protected ReadOnly lstMessages As New List(Of String)
     Private WithEvents timAnswer As New Timer With {.Interval = 50}
-    Private bolAnswerYes As Boolean = True
 
     Protected ReadOnly Property strWork As String
         Get
@@ -53,24 +52,17 @@ Public MustInherit Class WorkFolderTest
         Return frm
     End Function
 
-    ''' <summary>Answers the next message boxes with No instead of Yes/OK.</summary>
-    Protected Sub AnswerNo()
-        bolAnswerYes = False
-    End Sub
-
     ' Message boxes are modal: this timer runs inside their loop, records the text and clicks.
     Private Sub timAnswer_Tick(sender As Object, e As EventArgs) Handles timAnswer.Tick
         For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not frm.Modal OrElse Not frm.GetType().FullName.Contains("MessageBox") Then Continue For
             lstMessages.Add(String.Join(" ", frm.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) f.Name & "=" & CStr(f.GetValue(frm)))))
-            Dim btn As Button = frm.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = If(bolAnswerYes, DialogResult.Yes, DialogResult.No))
-            If btn Is Nothing Then btn = frm.Controls.OfType(Of Button)().First()
-            btn.PerformClick()
+            frm.Controls.OfType(Of Button)().First().PerformClick()
         Next
     End Sub
 
-    ''' <summary>Writes a one-page TIFF (1-bit G4 or 24-bit colour) at 200 dpi.</summary>
-    Protected Function MakeTiff(ByVal strPath As String, Optional ByVal intWidth As Integer = 160, Optional ByVal intHeight As Integer = 120, Optional ByVal bolMono As Boolean = True) As String
+    ''' <summary>Writes a one-page 1-bit G4 TIFF at 200 dpi, its top-left quarter black.</summary>
+    Protected Function MakeTiff(ByVal strPath As String, Optional ByVal intWidth As Integer = 160, Optional ByVal intHeight As Integer = 120) As String
         Using t As Tiff = Tiff.Open(strPath, "w")
             t.SetField(TiffTag.IMAGEWIDTH, intWidth)
             t.SetField(TiffTag.IMAGELENGTH, intHeight)
@@ -78,11 +70,11 @@ Public MustInherit Class WorkFolderTest
             t.SetField(TiffTag.YRESOLUTION, 200.0F)
             t.SetField(TiffTag.RESOLUTIONUNIT, ResUnit.INCH)
             t.SetField(TiffTag.ROWSPERSTRIP, intHeight)
-            t.SetField(TiffTag.BITSPERSAMPLE, If(bolMono, 1, 8))
-            t.SetField(TiffTag.SAMPLESPERPIXEL, If(bolMono, 1, 3))
-            t.SetField(TiffTag.PHOTOMETRIC, If(bolMono, Photometric.MINISWHITE, Photometric.RGB))
-            If bolMono Then t.SetField(TiffTag.COMPRESSION, Compression.CCITTFAX4)
-            Dim row(If(bolMono, (intWidth + 7) \ 8, intWidth * 3) - 1) As Byte
+            t.SetField(TiffTag.BITSPERSAMPLE, 1)
+            t.SetField(TiffTag.SAMPLESPERPIXEL, 1)
+            t.SetField(TiffTag.PHOTOMETRIC, Photometric.MINISWHITE)
+            t.SetField(TiffTag.COMPRESSION, Compression.CCITTFAX4)
+            Dim row((intWidth + 7) \ 8 - 1) As Byte
             For y As Integer = 0 To intHeight - 1
                 For x As Integer = 0 To row.Length - 1
                     row(x) = CByte(If(x < row.Length \ 2 AndAlso y < intHeight \ 2, 255, 0))
