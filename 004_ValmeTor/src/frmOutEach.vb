@@ -23,11 +23,7 @@ Public Class frmOutEach
 
     Private Sub frmOutEach_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            lblOutPath.Text = My.Settings.OutPath
-            cmbFolder.Items.Clear()
-            For Each strFolder As String In IO.Directory.GetDirectories(My.Settings.OutPath)
-                cmbFolder.Items.Add(IO.Path.GetFileName(strFolder))
-            Next
+            frmOutFolderSelect.ListOutFolders(lblOutPath, cmbFolder)
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, Me.Text)
@@ -37,27 +33,8 @@ Public Class frmOutEach
     '決定
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
-            Dim strPath As String = My.Settings.OutPath
-            Dim strFolder As String = cmbFolder.Text.Trim
-
-            ' A name not yet under the output path is created as a new folder.
-            If strFolder <> "" Then
-                Dim strMsg As String = ""
-                If CheckFileName(strFolder, lblFolder.Text, strMsg) = False Then
-                    MsgBox(strMsg, MsgBoxStyle.Information, Me.Text)
-                    cmbFolder.Focus()
-                    Exit Sub
-                End If
-                strPath = strPath & "\" & strFolder
-                If Not IO.Directory.Exists(strPath) Then
-                    IO.Directory.CreateDirectory(strPath)
-                End If
-            End If
-
-            '出力設定
-            encOut = System.Text.Encoding.GetEncoding("shift_jis")
-            bolOutPgVersion = My.Settings.OutCsvFileVersion
-            bolOutExtention = My.Settings.FileNameWithExt
+            Dim strPath As String = frmOutFolderSelect.DecideOutFolder(Me, cmbFolder, lblFolder.Text)
+            If strPath = "" Then Exit Sub
             bolPdfConvert = chkPdf.Enabled AndAlso chkPdf.Checked
 
             strEachSubFolderPath = strPath

@@ -15,13 +15,7 @@ Public Class frmOutFolderSelect
             If Me.Visible = False Then Exit Sub
 
             strOutSubFolderPath = ""
-
-            lblOutPath.Text = My.Settings.OutPath
-            cmbFolder.Items.Clear()
-            cmbFolder.Text = ""
-            For Each strFolder As String In IO.Directory.GetDirectories(My.Settings.OutPath)
-                cmbFolder.Items.Add(IO.Path.GetFileName(strFolder))
-            Next
+            ListOutFolders(lblOutPath, cmbFolder)
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, Me.Text)
@@ -31,27 +25,8 @@ Public Class frmOutFolderSelect
     '決定
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
-            Dim strPath As String = My.Settings.OutPath
-            Dim strFolder As String = cmbFolder.Text.Trim
-
-            ' A name not yet under the output path is created as a new folder.
-            If strFolder <> "" Then
-                Dim strMsg As String = ""
-                If CheckFileName(strFolder, lblFolder.Text, strMsg) = False Then
-                    MsgBox(strMsg, MsgBoxStyle.Information, Me.Text)
-                    cmbFolder.Focus()
-                    Exit Sub
-                End If
-                strPath = strPath & "\" & strFolder
-                If Not IO.Directory.Exists(strPath) Then
-                    IO.Directory.CreateDirectory(strPath)
-                End If
-            End If
-
-            '出力設定
-            encOut = System.Text.Encoding.GetEncoding("shift_jis")
-            bolOutPgVersion = My.Settings.OutCsvFileVersion
-            bolOutExtention = My.Settings.FileNameWithExt
+            Dim strPath As String = DecideOutFolder(Me, cmbFolder, lblFolder.Text)
+            If strPath = "" Then Exit Sub
             bolPdfConvert = False
 
             strOutSubFolderPath = strPath
@@ -61,5 +36,43 @@ Public Class frmOutFolderSelect
             MsgBox(ex.Message, MsgBoxStyle.Critical, Me.Text)
         End Try
     End Sub
+
+    ''' <summary>出力先（OutPath）の下のフォルダを一覧にする</summary>
+    Friend Shared Sub ListOutFolders(ByVal lblOutPath As Label, ByVal cmbFolder As ComboBox)
+        lblOutPath.Text = My.Settings.OutPath
+        cmbFolder.Items.Clear()
+        cmbFolder.Text = ""
+        For Each strFolder As String In IO.Directory.GetDirectories(My.Settings.OutPath)
+            cmbFolder.Items.Add(IO.Path.GetFileName(strFolder))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 入力した名前の出力先フォルダを決め（OutPath の下になければ作成、空なら OutPath）、出力設定を行う。
+    ''' 名前が使えないときはメッセージを出して "" を返す。
+    ''' </summary>
+    Friend Shared Function DecideOutFolder(ByVal frm As Form, ByVal cmbFolder As ComboBox, ByVal strItemName As String) As String
+        Dim strPath As String = My.Settings.OutPath
+        Dim strFolder As String = cmbFolder.Text.Trim
+
+        If strFolder <> "" Then
+            Dim strMsg As String = ""
+            If CheckFileName(strFolder, strItemName, strMsg) = False Then
+                MsgBox(strMsg, MsgBoxStyle.Information, frm.Text)
+                cmbFolder.Focus()
+                Return ""
+            End If
+            strPath = strPath & "\" & strFolder
+            If Not IO.Directory.Exists(strPath) Then
+                IO.Directory.CreateDirectory(strPath)
+            End If
+        End If
+
+        '出力設定
+        encOut = System.Text.Encoding.GetEncoding("shift_jis")
+        bolOutPgVersion = My.Settings.OutCsvFileVersion
+        bolOutExtention = My.Settings.FileNameWithExt
+        Return strPath
+    End Function
 
 End Class
