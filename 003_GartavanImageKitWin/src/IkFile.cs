@@ -54,7 +54,7 @@ namespace Gartavan.ImageKit
 
         /// <summary>
         /// Reads the page count and the header of page LoadPage. LF_NORMAL also decodes that page,
-        /// with the file's resolution, and returns it. LF_PAGE_BY_PAGE returns Nothing. Returns
+        /// with the file's resolution (96 dpi when it has none), and returns it. LF_PAGE_BY_PAGE returns Nothing. Returns
         /// Nothing when FileName is not a TIFF that has page LoadPage.
         /// </summary>
         public Image LoadImageFromFile(LoadFileType type)
@@ -67,10 +67,8 @@ namespace Gartavan.ImageKit
             MemoryStream stream = new MemoryStream(data);
             Image image = Image.FromStream(stream);
             image.SelectActiveFrame(FrameDimension.Page, LoadPage);
-            if (FileXdpi > 0 && FileYdpi > 0)
-            {
-                ((Bitmap)image).SetResolution(FileXdpi, FileYdpi);
-            }
+            // A page without resolution is read at 96 dpi, as Windows reads it.
+            ((Bitmap)image).SetResolution(FileXdpi > 0 ? FileXdpi : 96, FileYdpi > 0 ? FileYdpi : 96);
             Image?.Dispose();
             Image = image;
             imageStream = stream;

@@ -16,15 +16,17 @@ Public Class TiffAppendTests
         Directory.Delete(strDir, True)
     End Sub
 
-    ' Writes a one-page TIFF: 1-bit (G4) or 24-bit colour, at the given dpi.
+    ' Writes a one-page TIFF: 1-bit (G4) or 24-bit colour, at the given dpi (no resolution tags when 0).
     Private Function MakeTiff(ByVal strName As String, ByVal intWidth As Integer, ByVal intHeight As Integer, ByVal bolMono As Boolean, ByVal intDpi As Integer) As String
         Dim strPath As String = Path.Combine(strDir, strName)
         Using t As Tiff = Tiff.Open(strPath, "w")
             t.SetField(TiffTag.IMAGEWIDTH, intWidth)
             t.SetField(TiffTag.IMAGELENGTH, intHeight)
-            t.SetField(TiffTag.XRESOLUTION, CSng(intDpi))
-            t.SetField(TiffTag.YRESOLUTION, CSng(intDpi))
-            t.SetField(TiffTag.RESOLUTIONUNIT, ResUnit.INCH)
+            If intDpi > 0 Then
+                t.SetField(TiffTag.XRESOLUTION, CSng(intDpi))
+                t.SetField(TiffTag.YRESOLUTION, CSng(intDpi))
+                t.SetField(TiffTag.RESOLUTIONUNIT, ResUnit.INCH)
+            End If
             t.SetField(TiffTag.ROWSPERSTRIP, intHeight)
             t.SetField(TiffTag.PLANARCONFIG, PlanarConfig.CONTIG)
             Dim row() As Byte
@@ -97,16 +99,19 @@ Public Class TiffAppendTests
 
     <Fact>
     Public Sub PdfListMakesOnePdfPagePerTiffSizedFromDpi()
-        ' 400 x 300 px at 200 dpi is 2 x 1.5 inches (144 x 108 pt); 200 x 100 px at 100 dpi is 144 x 72 pt.
-        Dim strResult() As String = RunTiffAppend({Path.Combine(strDir, "out.pdf"), MakeTiff("a.tif", 400, 300, True, 200), MakeTiff("b.tif", 200, 100, False, 100)})
+        ' 400 x 300 px at 200 dpi is 2 x 1.5 inches (144 x 108 pt); 200 x 100 px at 100 dpi is 144 x 72 pt;
+        ' 400 x 300 px without resolution is read at 96 dpi: 300 x 225 pt.
+        Dim strResult() As String = RunTiffAppend({Path.Combine(strDir, "out.pdf"), MakeTiff("a.tif", 400, 300, True, 200), MakeTiff("b.tif", 200, 100, False, 100), MakeTiff("c.tif", 400, 300, False, 0)})
 
         Assert.Equal("True", strResult(4))
         Using doc = UglyToad.PdfPig.PdfDocument.Open(strResult(0))
-            Assert.Equal(2, doc.NumberOfPages)
+            Assert.Equal(3, doc.NumberOfPages)
             Assert.Equal(144, doc.GetPage(1).Width, 0)
             Assert.Equal(108, doc.GetPage(1).Height, 0)
             Assert.Equal(144, doc.GetPage(2).Width, 0)
             Assert.Equal(72, doc.GetPage(2).Height, 0)
+            Assert.Equal(300, doc.GetPage(3).Width, 0)
+            Assert.Equal(225, doc.GetPage(3).Height, 0)
         End Using
     End Sub
 
