@@ -856,8 +856,10 @@ Public Class frmNamePatternEdit
                             End If
                     End Select
 
-                    ' Grid row N stands for entry N+1, whose list choices are carried over.
+                    ' Grid row N stands for entry N+1, whose list choices and required flag are
+                    ' carried over.
                     If row.Index + 1 < lstOld.Count Then
+                        itemKeyTitle.bolNecessary = lstOld(row.Index + 1).bolNecessary
                         itemKeyTitle.lstPreset = lstOld(row.Index + 1).lstPreset
                         itemKeyTitle.lstPresetDefault = lstOld(row.Index + 1).lstPresetDefault
                     End If

@@ -5,6 +5,7 @@ Partial Class frmWorkTiff
     Friend WithEvents btnThumbnailUp As System.Windows.Forms.Button
     Friend WithEvents lstWorkTiff As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
     Friend WithEvents imgWorkTiff As System.Windows.Forms.ImageList
     Friend WithEvents btnThumbnailDown As System.Windows.Forms.Button
     Friend WithEvents btnThumbnailLast As System.Windows.Forms.Button

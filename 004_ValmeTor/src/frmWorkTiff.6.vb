@@ -497,12 +497,14 @@ Partial Public Class frmWorkTiff
                 ' Rows are re-added in lstKeyTitle order, so a row index equals the title index
                 ' used by lstSetDefault and lstValue.
                 dtb.Rows.Clear()
+                lstYesNoIndex.Clear()
 
                 '項目リストの初期化
                 Dim intIndex As Integer = 0
                 For Each cls As clsKeyTitle In lstKeyTitle
                     Dim drw As DataRow = dtb.Rows.Add()
                     drw.Item("clmTitle") = cls.strTitle
+                    If cls.intType = clsKeyTitle.numDataType.TYPE_YESNO Then lstYesNoIndex.Add(intIndex)
                     '必須入力項目なら
                     If cls.bolNecessary Then
                         lstSetDefault.Add(intIndex)

@@ -64,11 +64,13 @@ Partial Public Class frmWorkTiff
                 ' grid row i matches lstValue(i).
                 Dim dataTable As DataTable = DataSet.Tables(0)
                 dataTable.Rows.Clear()
+                lstYesNoIndex.Clear()
 
                 For Each iKey As clsKeyTitle In lstKeyTitle
                     Dim dataRow As DataRow = dataTable.Rows.Add
 
                     dataRow("clmTitle") = iKey.strTitle
+                    If iKey.intType = clsKeyTitle.numDataType.TYPE_YESNO Then lstYesNoIndex.Add(dataTable.Rows.Count - 1)
                 Next
                 ' The rows were replaced, so no cell from the old rows stays active.
                 grdWord.ActiveCell = Nothing

@@ -648,6 +648,10 @@ Partial Public Class frmWorkTiff
         PdfFit(1)
     End Sub
 
+    Private Sub btnAllFit_Click(sender As Object, e As EventArgs) Handles btnAllFit.Click
+        PdfFit(0)
+    End Sub
+
     Private Sub optPdfSelect_CheckedChanged(sender As Object, e As EventArgs) Handles optPdfSelect.CheckedChanged
         Try
             pdfViewer.MouseTool = CType(7, MouseToolType)

@@ -61,6 +61,7 @@ Partial Class frmWorkTiff
         Me.btnThumbnailUp = New System.Windows.Forms.Button()
         Me.lstWorkTiff = New System.Windows.Forms.ListView()
         Me.ColumnHeader2 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
+        Me.ColumnHeader3 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.imgWorkTiff = New System.Windows.Forms.ImageList(Me.components)
         Me.imgIcn = New System.Windows.Forms.ImageList(Me.components)
         Me.btnThumbnailDown = New System.Windows.Forms.Button()
@@ -428,7 +429,7 @@ Partial Class frmWorkTiff
         '
         Me.lstWorkTiff.AllowDrop = True
         Me.lstWorkTiff.BackColor = System.Drawing.Color.FromArgb(CType(CType(249, Byte), Integer), CType(CType(249, Byte), Integer), CType(CType(251, Byte), Integer))
-        Me.lstWorkTiff.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader2})
+        Me.lstWorkTiff.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader2, Me.ColumnHeader3})
         Me.lstWorkTiff.Dock = System.Windows.Forms.DockStyle.Fill
         Me.lstWorkTiff.FullRowSelect = True
         Me.lstWorkTiff.HideSelection = False
@@ -451,6 +452,11 @@ Partial Class frmWorkTiff
         '
         Me.ColumnHeader2.Text = "ファイル名"
         Me.ColumnHeader2.Width = 250
+        '
+        'ColumnHeader3
+        '
+        Me.ColumnHeader3.Text = "登録ファイル名"
+        Me.ColumnHeader3.Width = 150
         '
         'imgWorkTiff
         '

@@ -86,12 +86,12 @@ Partial Public Class frmWorkTiff
             Next
 
             '作業フォルダのファイル一覧
+            grdPropertyEnable(False)
             InitList(Me)
             If Not CreateList(Me, strWorkFolder, lstKeyTitle, strError) Then
                 MsgBox(strError, MsgBoxStyle.Critical, Application.ProductName)
             End If
             lstWorkTiffProperty(True)
-            grdPropertyEnable(False)
 
             '出力ボタン（設定の出力方法による）
             btnOut.Visible = (My.Settings.OutKobetsuSelect = 2)

@@ -25,6 +25,7 @@ Module modWorkIk9ImageView
             frmTarget.IK9.File.FileName = dicTiffFilePath(intReadPage)
             If Not frmTarget.IK9.File.LoadFile(ImageKit9Lib.LoadFileConstants.LF_NORMAL) Then Return
             frmTarget.IK9.Display(ImageKit9Lib.DispModeConstants.DISP_FIT)
+            frmTarget.SetScaleValue()
             frmTarget.IK9.Visible = True
             intIk9NowPage = intReadPage
 

@@ -978,9 +978,10 @@ Module modWorkTiffFileList
                     clsThumb = CType(frmTarget.lstWorkTiff.Items(i).Tag, clsThumbnailImage)
                 End If
                 If clsThumb.bolMulti = True Then
-                    batchFiles = Directory.GetFiles(strWorkFolder & "\" & clsThumb.strFileName)
-                    ' The pages of a merged folder are renamed in the order GetFiles returns them
-                    ' and take the target's extension.
+                    Dim dicPageFile As Dictionary(Of Integer, String) = Nothing
+                    batchFiles = GetPageFiles(strWorkFolder & "\" & clsThumb.strFileName, dicPageFile).Select(Function(intPage) dicPageFile(intPage)).ToArray()
+                    ' The pages of a merged folder are renamed in page-number order and take the
+                    ' target's extension.
                     For Each strWorkFile In batchFiles
                         strFileNameWithoutExt = System.IO.Path.GetFileNameWithoutExtension(strWorkFile)
                         currentNo = currentNo + 1

@@ -27,6 +27,7 @@ Public Class PageListTests
         Assert.False(File.Exists(Path.Combine(strWork, "note.txt")))
         Assert.True(frm.IK9.Visible)
         Assert.Equal(120, frm.IK9.ImageWidth)
+        Assert.Equal(CInt(frm.IK9.DispScaleX * 100), frm.iK9Scale.Value)
         Assert.Empty(lstMessages)
 
         ' A folder that is gone is refused.
@@ -276,6 +277,11 @@ Public Class PageListTests
         frm.tolSetGroup.PerformClick()
         Assert.Equal({"a-1.tif", "a-2.tif"}, Texts(frm))
         Assert.Equal({110, 130}, PageWidths(Path.Combine(strWork, "a-1.tif"), 2))
+
+        ' A document of twelve pages grouped after the others keeps its page order.
+        OpenPages(frm, MakeMultiTiff(Path.Combine(strSrc, "m.tif"), 12))
+        frm.tolAllGroup.PerformClick()
+        Assert.Equal({110, 130, 120}.Concat(Enumerable.Range(1, 12).Select(Function(p) 100 + 10 * p)).ToArray(), PageWidths(Path.Combine(strWork, "a-1.tif"), 15))
         Assert.Empty(lstMessages)
     End Sub
 

@@ -53,6 +53,8 @@ Public Class PdfTests
         frm.btnZoomout.PerformClick()
         frm.btnZoomout.PerformClick()
         Assert.Equal(0.9, frm.pdfViewer.Zoom, 3)
+        frm.btnAllFit.PerformClick()
+        Assert.Equal(Math.Min(frm.pdfViewer.ClientSize.Width / PageWidth(0), frm.pdfViewer.ClientSize.Height / (sizPages(0).Height * 96 / 72.0)), frm.pdfViewer.Zoom, 3)
         frm.btnPdfViewFit.PerformClick()
         Assert.Equal(frm.pdfViewer.ClientSize.Width / PageWidth(0), frm.pdfViewer.Zoom, 3)
 

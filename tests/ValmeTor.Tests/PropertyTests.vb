@@ -75,7 +75,7 @@ Public Class PropertyTests
 
     <Fact>
     Public Sub NamePatternOfPropertySeparatorAndNumberIsSavedAndReadBack()
-        WriteTitleInfo("TYPE_STRING,20,取引先", "TYPE_PRESET,0,区分", "PRESET_LIST:区分", "東京", "大阪")
+        WriteTitleInfo("TYPE_STRING|n,20,取引先", "TYPE_PRESET,0,区分", "PRESET_LIST:区分", "東京", "大阪")
         Dim frm As frmWorkTiff = StartMainForm()
 
         Using frmEdit As New frmNamePatternEdit(frm.lstKeyTitle, frm.lstNamePattern, False)
@@ -109,6 +109,7 @@ Public Class PropertyTests
 
         Assert.Equal({"1:0:取引先:", "2:0::_", "1:0:区分:", "3:3::"}, frm.lstNamePattern.Select(Function(p) CInt(p.intType) & ":" & p.intNumberLength & ":" & p.strProperty & ":" & p.strSeparater).ToArray())
         Assert.Equal({"東京", "大阪"}, frm.lstKeyTitle(2).lstPreset)
+        Assert.True(frm.lstKeyTitle(1).bolNecessary)
     End Sub
 
 #End Region
@@ -141,10 +142,16 @@ Public Class PropertyTests
         Using frmProp As New frmList(frm)
             frmProp.Show()
             frmProp.btnPropertyDown.PerformClick()
+            Assert.Equal({"登録ファイル名", "取引先※"}, {frm.lstWorkTiff.Columns(1).Text, frm.lstWorkTiff.Columns(2).Text})
             Assert.Equal("山田商店", frm.lstWorkTiff.Items(1).SubItems(2).Text)
             Assert.Equal({"", "", "", "", "", "", ""}, CType(frm.lstWorkTiff.Items(0).Tag, clsThumbnailImage).lstValue)
             frmProp.Close()
         End Using
+
+        ' On the next start the top document is selected and its values can be entered.
+        frm = Restart(frm)
+        Assert.Equal(0, frm.lstWorkTiff.SelectedIndices(0))
+        Assert.True(frm.grdWord.Enabled AndAlso frm.btnPropertyAllFile.Enabled AndAlso frm.btnOpenList.Enabled)
     End Sub
 
     <Fact>
