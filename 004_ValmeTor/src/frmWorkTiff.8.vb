@@ -460,6 +460,13 @@ Partial Public Class frmWorkTiff
             MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
         End Try
     End Sub
+    Private Sub tolGetCsv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tolGetCsv.Click
+        Try
+            OpenListForm(True)
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
+        End Try
+    End Sub
     Private Sub OpenListForm(ByVal bolCsvClick As Boolean)
         Try
             ' Opening the list form needs the HASP check to pass.

@@ -11,8 +11,9 @@ Public Class LicenceTests
         frm.tolOpenFolder.PerformClick()
         frm.tolOpenFile.PerformClick()
         frm.tolPatternEdit.PerformClick()
+        frm.tolGetCsv.PerformClick()
 
-        Assert.Equal(3, lstMessages.Count)
+        Assert.Equal(4, lstMessages.Count)
         Assert.All(lstMessages, Sub(m) Assert.Contains(strNoLicence, m))
         Assert.Empty(frm.lstWorkTiff.Items)
         Assert.Empty(Directory.GetFileSystemEntries(strWork, "*.tif"))
