@@ -475,22 +475,22 @@ Public Class clsPrintTiff
 
         If bolRotate Then
 
-            ' With Margins.Left at 100 and 400 dpi, this gives 100 / 100 * 400 / 25.4 = 15.7,
-            ' which is stored as 16.
-            intLeftStartPosi = pdPrintDoc.DefaultPageSettings.Margins.Left / 100 * objIK.File.FileXdpi / 25.4
+            ' Margins are in hundredths of an inch, so Margins.Left at 100 and 400 dpi gives
+            ' 100 / 100 * 400 = 400 pixels.
+            intLeftStartPosi = pdPrintDoc.DefaultPageSettings.Margins.Left / 100 * objIK.File.FileXdpi
             ' Move_X is a percentage of the margin offset. It is added when the image is rotated
-            ' and subtracted otherwise, so 16 with Move_X 50 gives 24 or 8.
+            ' and subtracted otherwise, so 400 with Move_X 50 gives 600 or 200.
             intLeftStartPosi = intLeftStartPosi + intLeftStartPosi * intMove_X / 100
 
-            intTopStartPosi = pdPrintDoc.DefaultPageSettings.Margins.Top / 100 * objIK.File.FileYdpi / 25.4
+            intTopStartPosi = pdPrintDoc.DefaultPageSettings.Margins.Top / 100 * objIK.File.FileYdpi
             intTopStartPosi = intTopStartPosi + intTopStartPosi * intMove_Y / 100
 
         Else
 
-            intLeftStartPosi = pdPrintDoc.DefaultPageSettings.Margins.Left / 100 * objIK.File.FileXdpi / 25.4
+            intLeftStartPosi = pdPrintDoc.DefaultPageSettings.Margins.Left / 100 * objIK.File.FileXdpi
             intLeftStartPosi = intLeftStartPosi - (intLeftStartPosi * intMove_X / 100)
 
-            intTopStartPosi = pdPrintDoc.DefaultPageSettings.Margins.Top / 100 * objIK.File.FileYdpi / 25.4
+            intTopStartPosi = pdPrintDoc.DefaultPageSettings.Margins.Top / 100 * objIK.File.FileYdpi
             intTopStartPosi = intTopStartPosi - (intTopStartPosi * intMove_Y / 100)
 
         End If

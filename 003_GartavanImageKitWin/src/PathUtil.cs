@@ -60,6 +60,8 @@ namespace Gartavan.ImageKit.Win
             g.DrawLine(pen2, right - 0, top + 1, right - 0, bottom - 0);
             g.DrawLine(pen2, left + 2, bottom - 1, right - 1, bottom - 1);
             g.DrawLine(pen2, right - 1, top + 2, right - 1, bottom - 1);
+            pen.Dispose();
+            pen2.Dispose();
         }
 
         /// <summary>

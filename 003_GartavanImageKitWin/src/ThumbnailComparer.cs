@@ -42,13 +42,13 @@ namespace Gartavan.ImageKit.Win
                     }
                 case ThumbnailSort.FileExtName:
                     {
-                        // Slot 0 holds the extension found for y and slot 1 the one for x. A name
+                        // Slot 0 holds the extension found for x and slot 1 the one for y. A name
                         // that matches no entry leaves its slot null, and string.Compare places
                         // null before any string.
                         string[] array = new string[2];
                         for (int i = 0; i < 2; i++)
                         {
-                            string c = ((i == 0) ? ((IKSORTDATA)y).pFileName : ((IKSORTDATA)x).pFileName).ToUpper();
+                            string c = ((i == 0) ? ((IKSORTDATA)x).pFileName : ((IKSORTDATA)y).pFileName).ToUpper();
                             for (int j = 0; j < extensions.Length; j++)
                             {
                                 // Empty entries in the extension list are skipped.
@@ -68,8 +68,9 @@ namespace Gartavan.ImageKit.Win
                                 {
                                     text = "";
                                 }
-                                string b = ".*." + text;
-                                if (string.Compare(c, b, true) == 0)
+                                // The file's own extension is compared with the entry's.
+                                string b = "." + text;
+                                if (string.Compare(System.IO.Path.GetExtension(c), b, true) == 0)
                                 {
                                     array[i] = text;
                                     break;
@@ -79,7 +80,7 @@ namespace Gartavan.ImageKit.Win
                         switch (order)
                         {
                             case SortOrder.Ascending:
-                                // Compares slot 0 (y) with slot 1 (x). The descending case swaps
+                                // Compares slot 0 (x) with slot 1 (y). The descending case swaps
                                 // the operands.
                                 return string.Compare(array[0], array[1], true);
                             default:

@@ -17,7 +17,7 @@ namespace Interop
 
         internal const uint AllocMoveable = 2u;
 
-        internal const uint AllocDiscardable = 3u;
+        internal const uint AllocDiscardable = 256u;
 
         internal const uint ReallocDefault = 0u;
 
