@@ -68,7 +68,7 @@ Public Class CustomDataGridView : Inherits DataGridView
 
     Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
         If (e.KeyCode = Keys.Enter) Then
-            Return ProcessTabKey(e.KeyCode)
+            Return ProcessTabKey(e.KeyData)
         Else
             Return MyBase.ProcessDataGridViewKey(e)
         End If

@@ -40,6 +40,7 @@ Public Class clsIK9Scan
                     Else
                         strTemp = strDevice.Substring(0, num1 - 1)
                         strDevice = strDevice.Substring(num1)
+                        lstScanDevice.Add(strTemp)
                     End If
                     Do
                         ' InStr is 1-based: 0 means no comma remains and 1 means an empty name,

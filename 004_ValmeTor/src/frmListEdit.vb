@@ -16,9 +16,9 @@ Public Class frmListEdit
 
         strName = Name
         strDataType = DataType
-        ' The caller's list is kept by reference. Add appends to it in place, while reordering and
-        ' deleting replace this field with a new list.
-        lstPreset = Preset
+        ' A copy is edited, so the caller's list changes only when the caller takes lstPreset
+        ' after OK.
+        lstPreset = New List(Of String)(Preset)
         lstPresetDefault = PresetDefault
     End Sub
 

@@ -30,6 +30,12 @@ Public Class frmNamePatternEdit
     Private dicProperty As Dictionary(Of String, Integer)
 
     ''' <summary>
+    ''' GridViewが作った行ごとの抽出キー項目設定リストの位置
+    ''' </summary>
+    ''' <remarks>行の削除や整列の後も、行と元の項目の対応を保つ</remarks>
+    Private dicRowIndex As Dictionary(Of DataRow, Integer)
+
+    ''' <summary>
     ''' 読込設定フラグ
     ''' </summary>
     ''' <remarks>コンストラクタの3つめの引数値</remarks>
@@ -122,15 +128,15 @@ Public Class frmNamePatternEdit
             '属性タイプ
             Dim tblDataTypeX As DataTable = DataSet.Tables("DataType")
             tblDataTypeX.Rows.Clear()
-            For i As Integer = 0 To 5
-                ' Rows for ids 0 to 5 feed the type combo box, each named by matching its id
+            For i As Integer = 0 To 6
+                ' Rows for ids 0 to 6 feed the type combo box, each named by matching its id
                 ' against numDataType. An id matching no case gets an empty name. The table is
                 ' filled before GridView so the combo column can show names for loaded types.
                 Dim datarow As DataRow = tblDataTypeX.Rows.Add
                 datarow.Item(0) = i
                 Dim strTypeName As String = ""
                 Select Case i
-                    Case clsKeyTitle.numDataType.TYPE_TODAY
+                    Case clsKeyTitle.numDataType.TYPE_DATE
                         strTypeName = "日付型"
                     Case clsKeyTitle.numDataType.TYPE_DATETIME
                         strTypeName = "日時型"
@@ -181,6 +187,7 @@ Public Class frmNamePatternEdit
             Dim numIndex As Integer = 0
 
             tblTitleInfoX.Rows.Clear()
+            dicRowIndex = New Dictionary(Of DataRow, Integer)
 
             For Each itemX As clsKeyTitle In lstKeyTitle
 
@@ -188,6 +195,7 @@ Public Class frmNamePatternEdit
                 ' unchanged at the front of every list it builds, and grid rows start at clmId 1.
                 If numIndex > 0 Then
                     Dim datarow As DataRow = tblTitleInfoX.Rows.Add
+                    dicRowIndex.Add(datarow, numIndex)
 
                     datarow.Item("clmSort") = numIndex
                     datarow.Item("clmId") = numIndex
@@ -636,6 +644,7 @@ Public Class frmNamePatternEdit
                 '名称パタン表示
                 ShowNamePattern()
             End If
+            frmNamePatternDB.Dispose()
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, Text)
@@ -856,12 +865,13 @@ Public Class frmNamePatternEdit
                             End If
                     End Select
 
-                    ' Grid row N stands for entry N+1, whose list choices and required flag are
-                    ' carried over.
-                    If row.Index + 1 < lstOld.Count Then
-                        itemKeyTitle.bolNecessary = lstOld(row.Index + 1).bolNecessary
-                        itemKeyTitle.lstPreset = lstOld(row.Index + 1).lstPreset
-                        itemKeyTitle.lstPresetDefault = lstOld(row.Index + 1).lstPresetDefault
+                    ' A row that GridView made from an entry carries over that entry's list choices
+                    ' and required flag, wherever the row stands now.
+                    Dim numOld As Integer
+                    If dicRowIndex.TryGetValue(CType(row.DataBoundItem, DataRowView).Row, numOld) Then
+                        itemKeyTitle.bolNecessary = lstOld(numOld).bolNecessary
+                        itemKeyTitle.lstPreset = lstOld(numOld).lstPreset
+                        itemKeyTitle.lstPresetDefault = lstOld(numOld).lstPresetDefault
                     End If
 
                     ' Rows failing the length rule are dropped silently here. DataCheck normally
@@ -920,7 +930,8 @@ Public Class frmNamePatternEdit
             ' Only string, list and date items get a sample, and each takes the next letter A to
             ' Z, wrapping after Z. A string item of length 4 given letter B shows "BBBB", and a
             ' list item shows one letter. A date item shows "yyyymmdd" but still uses up a letter.
-            ' Number, date-time and yes/no items add nothing.
+            ' Number, date-time and yes/no items add nothing. A title typed twice takes the later
+            ' row's sample; DataCheck reports the duplicate on OK or save.
             For Each itemKeyTitle As clsKeyTitle In lstTitle
 
                 If itemKeyTitle.intType = clsKeyTitle.numDataType.TYPE_STRING OrElse _
@@ -930,12 +941,12 @@ Public Class frmNamePatternEdit
                 Then
                     If itemKeyTitle.intType = clsKeyTitle.numDataType.TYPE_LIST Then
                         Dim str As String = Space(1).Replace(Space(1), strChar)
-                        dicSample.Add(itemKeyTitle.strTitle, str)
+                        dicSample(itemKeyTitle.strTitle) = str
                     ElseIf itemKeyTitle.intType = clsKeyTitle.numDataType.TYPE_TODAY Then
-                        dicSample.Add(itemKeyTitle.strTitle, "yyyymmdd")
+                        dicSample(itemKeyTitle.strTitle) = "yyyymmdd"
                     Else
                         Dim strPattern As String = Space(itemKeyTitle.intLength1).Replace(Space(1), strChar)
-                        dicSample.Add(itemKeyTitle.strTitle, strPattern)
+                        dicSample(itemKeyTitle.strTitle) = strPattern
                     End If
 
                     If strChar = "Z" Then

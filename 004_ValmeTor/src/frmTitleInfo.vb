@@ -1,12 +1,13 @@
 ''' <summary>
 ''' Edits the attribute field list. Entry 0 of lstKeyTitle is kept aside and never shown, and each
-''' grid row stands for the entry one position later. bolResult becomes True only when apply
-''' succeeds.
+''' row that GridView makes stands for the entry one position later, also after rows are deleted or
+''' sorted. bolResult becomes True only when apply succeeds.
 ''' </summary>
 Public Class frmTitleInfo
     Public lstKeyTitle As List(Of clsKeyTitle) = Nothing '属性項目リスト
     Public lstNamePattern As List(Of clsNamePattern) = Nothing '登録名称パターンリスト
     Private dicProperty As Dictionary(Of String, Integer) '登録名称の構成置換対象を格納するDictionary(項目名称,データグリッド上の行インデックス)
+    Private dicRowIndex As Dictionary(Of DataRow, Integer) 'GridViewが作った行ごとのlstKeyTitle上の位置(行の削除・整列後も変わらない)
 
     Public bolResult As Boolean
     Private bolImportSetting As Boolean
@@ -141,15 +142,16 @@ Public Class frmTitleInfo
             Dim Kcnt As Integer = 0
 
             dt.Rows.Clear()
+            dicRowIndex = New Dictionary(Of DataRow, Integer)
 
             For Each Keytitle As clsKeyTitle In lstKeyTitle
 
-                ' Entry 0 of lstKeyTitle is never put in the grid, and rows are numbered from 1,
-                ' so grid row N stands for list entry N+1. SaveToList and btnListEdit_Click rely
-                ' on this offset.
+                ' Entry 0 of lstKeyTitle is never put in the grid, and rows are numbered from 1.
+                ' dicRowIndex keeps each row's entry for SaveToList and btnListEdit_Click.
                 If Kcnt > 0 Then
 
                     Dim dr As DataRow = dt.Rows.Add
+                    dicRowIndex.Add(dr, Kcnt)
 
                     dr("clmSort") = Kcnt
                     dr("clmId") = Kcnt
@@ -827,12 +829,11 @@ Public Class frmTitleInfo
                 End If
 
 
-                ' Grid rows map to lstKeyTitle by position, offset by one because entry 0 is never
-                ' shown. Grid row 0 takes the list choices of entry 1, and row 3 those of entry 4.
-                ' Rows past the end of the old list get no choices.
-                Dim RowIndex As Integer = Row.Index + 1
+                ' A row that GridView made takes the list choices of the entry it was made from,
+                ' wherever it stands now. Rows added since get no choices.
+                Dim RowIndex As Integer
                 '選択肢・デフォルト選択値は、元の設定を引き継ぐ
-                If RowIndex < lstPattern.Count Then
+                If dicRowIndex.TryGetValue(CType(Row.DataBoundItem, DataRowView).Row, RowIndex) Then
 
                     Keytitle_new.lstPreset = lstPattern(RowIndex).lstPreset
                     Keytitle_new.lstPresetDefault = lstPattern(RowIndex).lstPresetDefault
@@ -888,6 +889,7 @@ Public Class frmTitleInfo
                 btnOK.Enabled = True
                 ShowNamePattern()
             End If
+            frm.Dispose()
 
         Catch ex As Exception
 
@@ -1045,9 +1047,9 @@ Public Class frmTitleInfo
             Dim cell2 As DataGridViewTextBoxCell = Me.grdTitle.SelectedRows(0).Cells(2)
             Dim cell3 As DataGridViewComboBoxCell = Me.grdTitle.SelectedRows(0).Cells(3)
             Dim strId As String = CStr(cell2.EditedFormattedValue)
-            ' Same one-row offset as SaveToList. A row added after the list was loaded has no
-            ' entry yet, so the index fails and the catch shows the message asking to apply first.
-            Dim intIdx As Integer = Me.grdTitle.SelectedRows(0).Index + 1
+            ' The row's entry as in SaveToList. A row added after the list was loaded has no entry
+            ' yet, so the lookup fails and the catch shows the message asking to apply first.
+            Dim intIdx As Integer = dicRowIndex(CType(Me.grdTitle.SelectedRows(0).DataBoundItem, DataRowView).Row)
 
             '未設定ならEmptyListをセットしておく
             If lstKeyTitle(intIdx).lstPreset Is Nothing Then
@@ -1064,7 +1066,7 @@ Public Class frmTitleInfo
             If frm.bolSet = True Then
 
                 ' The choices are written straight into lstKeyTitle entries; SaveToList later
-                ' copies them onto the rows by position.
+                ' copies them onto the rows made from those entries.
                 lstKeyTitle(intIdx).lstPreset = frm.lstPreset
                 lstKeyTitle(intIdx).lstPresetDefault = frm.lstPresetDefault
 

@@ -130,7 +130,10 @@ Public Class frmWorkFolder
             ' test, and "C:\Data\<product name>\Out" fails the second.
             Dim strCheckWork As String = strWorkPath & "\" & Application.ProductName & "\"
 
-            If strCheckWork.StartsWith(strOutPath) = True Then
+            ' The output path matches only up to a folder separator, so a sibling whose name
+            ' merely starts with it passes.
+            Dim strCheckOut As String = strOutPath.TrimEnd("\"c, "/"c)
+            If strCheckWork.StartsWith(strCheckOut & "\") OrElse strCheckWork.StartsWith(strCheckOut & "/") Then
                 Me.txtWorkPath.Focus()
                 MsgBox(Me.lblOutPath.Text & "配下のフォルダを" & Me.lblWorkPath.Text & "にすることはできません。再入力してください。", MsgBoxStyle.Information, Me.Text)
                 Exit Sub
@@ -195,11 +198,10 @@ Public Class frmWorkFolder
                 .Description = Me.lblWorkPath.Text & "を作成する場所を指定してください。"
                 .RootFolder = System.Environment.SpecialFolder.Desktop
                 .SelectedPath = System.Environment.GetFolderPath(Environment.SpecialFolder.Personal)
-                ' The dialog result is not checked. On Cancel, the box receives whatever
-                ' SelectedPath holds, which is the Personal folder preset above.
-                .ShowDialog()
+                ' On Cancel the box keeps its folder.
+                Dim dlgResult As DialogResult = .ShowDialog()
                 Me.Refresh()
-                Me.txtWorkPath.Text = .SelectedPath
+                If dlgResult = DialogResult.OK Then Me.txtWorkPath.Text = .SelectedPath
             End With
 
         Catch ex As Exception
@@ -220,11 +222,10 @@ Public Class frmWorkFolder
 
             With strPath
                 .Description = Me.lblOutPath.Text & "を指定してください。"
-                ' There is no preset path here, so on Cancel the box receives the dialog's default
-                ' SelectedPath.
-                .ShowDialog()
+                ' There is no preset path here. On Cancel the box keeps its folder.
+                Dim dlgResult As DialogResult = .ShowDialog()
                 Me.Refresh()
-                Me.txtOutPath.Text = .SelectedPath
+                If dlgResult = DialogResult.OK Then Me.txtOutPath.Text = .SelectedPath
             End With
 
         Catch ex As Exception
@@ -291,10 +292,10 @@ Public Class frmWorkFolder
                 .Description = Me.lblInFoler.Text & "を作成する場所を指定してください。"
                 .RootFolder = System.Environment.SpecialFolder.Desktop
                 .SelectedPath = System.Environment.GetFolderPath(Environment.SpecialFolder.Personal)
-                ' As with the work folder, Cancel copies the Personal folder preset into the box.
-                .ShowDialog()
+                ' As with the work folder, on Cancel the box keeps its folder.
+                Dim dlgResult As DialogResult = .ShowDialog()
                 Me.Refresh()
-                Me.txtInPath.Text = .SelectedPath
+                If dlgResult = DialogResult.OK Then Me.txtInPath.Text = .SelectedPath
             End With
 
         Catch ex As Exception

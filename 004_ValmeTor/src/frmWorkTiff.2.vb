@@ -569,7 +569,7 @@ Partial Public Class frmWorkTiff
 
                 Case Keys.Up
                     '上のセルへ
-                    g.PerformAction(UltraGridAction.EnterEditMode)
+                    g.PerformAction(UltraGridAction.ExitEditMode)
                     g.PerformAction(UltraGridAction.AboveCell)
                     e.Handled = True
                     g.PerformAction(UltraGridAction.EnterEditMode)

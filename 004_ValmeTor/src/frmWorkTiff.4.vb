@@ -99,6 +99,7 @@ Partial Public Class frmWorkTiff
     End Function
 
     Private Function CreateMultiTiff(strFolderPath As String, bolMulti As Boolean, ByRef strSavePath As String, ByRef strError As String) As Boolean
+        Dim strResultPath As String = ""
         Try
 
             Dim lstTiffFiles As New List(Of String)
@@ -115,8 +116,8 @@ Partial Public Class frmWorkTiff
 
             If bolPdfConvert = True Then
                 If lstPgNum.Count > 0 Then
-                    lstTiffFiles.Add(IO.Path.GetDirectoryName(lstPgNum(0)) & "\" _
-                                     & IO.Path.GetFileNameWithoutExtension(lstPgNum(0)) & ".pdf")
+                    lstTiffFiles.Add(IO.Path.GetDirectoryName(dicFiles(lstPgNum(0))) & "\" _
+                                     & IO.Path.GetFileNameWithoutExtension(dicFiles(lstPgNum(0))) & ".pdf")
                 End If
             End If
 
@@ -126,7 +127,7 @@ Partial Public Class frmWorkTiff
 
             If lstTiffFiles.Count > 0 Then
 
-                Dim strResultPath As String = System.IO.Path.GetTempFileName
+                strResultPath = System.IO.Path.GetTempFileName
 
                 ' The list file is written as UTF-16 with one path per line, in page order. The
                 ' tool receives only this file's path as its argument.
@@ -183,11 +184,6 @@ Partial Public Class frmWorkTiff
                     bResult = True
                 End If
 
-                ' The temporary list and result files are removed only on this path. An earlier
-                ' Return leaves them in the temp folder.
-                DeleteFileForce(strResultPath)
-                DeleteFileForce(strExportResult)
-
                 Return bResult
 
             Else
@@ -205,6 +201,13 @@ Partial Public Class frmWorkTiff
             strError = ex.Message
             Return False
 
+        Finally
+            ' The temporary list and result files are removed on every path.
+            If strResultPath <> "" Then
+                DeleteFileForce(strResultPath)
+                DeleteFileForce(strResultPath & ".Result")
+            End If
+
         End Try
     End Function
 
@@ -214,20 +217,21 @@ Partial Public Class frmWorkTiff
 
         Try
             ' プログラムをプロセスオブジェクトに
-            Dim p As System.Diagnostics.Process =
+            Using p As System.Diagnostics.Process =
                         System.Diagnostics.Process.Start(strPgPath, strParameter)
 
-            ' 指定時間が過ぎてもプログラムが終了しない場合 
-            If p.WaitForExit(intTimeOut) = False Then
-                If p Is Nothing = True Then
-                    strError = "TiffAppendの起動が確認できませんでした。"
-                    Return False
-                Else
-                    p.Kill()
-                    strError = "TiffAppendの処理がタイムアウトしました。"
-                    Return False
+                ' 指定時間が過ぎてもプログラムが終了しない場合 
+                If p.WaitForExit(intTimeOut) = False Then
+                    If p Is Nothing = True Then
+                        strError = "TiffAppendの起動が確認できませんでした。"
+                        Return False
+                    Else
+                        p.Kill()
+                        strError = "TiffAppendの処理がタイムアウトしました。"
+                        Return False
+                    End If
                 End If
-            End If
+            End Using
             Return True
         Catch ex As Exception
             strError = ex.Message
@@ -505,6 +509,10 @@ Partial Public Class frmWorkTiff
             Exit Sub
 
         Catch ex As Exception
+            ' A failed move keeps the old name on screen and tells why, as the checks above do.
+            strNameEditMsg = ex.Message
+            TimerNameEditMsg.Enabled = True
+            e.CancelEdit = True
         Finally
             ' Label editing is switched off after every attempt and must be enabled again for the
             ' next rename.

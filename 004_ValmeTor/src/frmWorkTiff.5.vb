@@ -282,6 +282,7 @@ Partial Public Class frmWorkTiff
                         strWorkPDFPath = System.IO.Path.GetDirectoryName(strFilePath) & "\" & strWorkTifPath
                         If File.Exists(strWorkPDFPath) = False Then
                             If strWorkTifName.EndsWith(".tif") OrElse strWorkTifName.EndsWith(".tiff") Then
+                                strWorkTifPath = strWorkTifName
                                 strWorkPDFPath = System.IO.Path.GetDirectoryName(strFilePath) & "\" & strWorkTifName
                                 If File.Exists(strWorkPDFPath) = False Then
                                     'Err元々ファイルが無い
@@ -308,6 +309,7 @@ Partial Public Class frmWorkTiff
                     strWorkPDFPath = System.IO.Path.GetDirectoryName(strFilePath) & "\" & strWorkTifPath
                     If File.Exists(strWorkPDFPath) = False Then
                         If strWorkTifName.EndsWith(".pdf") Then
+                            strWorkTifPath = strWorkTifName
                             strWorkPDFPath = System.IO.Path.GetDirectoryName(strFilePath) & "\" & strWorkTifName
                             If File.Exists(strWorkPDFPath) = False Then
                                 'Err元々ファイルが無い
@@ -330,6 +332,8 @@ Partial Public Class frmWorkTiff
                     End If
                 End If
 
+                ' A row whose file is already listed is skipped after the message.
+                Dim bolListed As Boolean = False
                 For Each clsitem As ListViewItem In lstWorkTiff.Items
                     If clsitem.Text = strWorkTifPath Then
                         strError = "作業フォルダに同名のファイルが存在します。(" & strWorkTifPath & ")"
@@ -337,10 +341,12 @@ Partial Public Class frmWorkTiff
                         If optErrMsg = MsgBoxResult.Cancel Then
                             Return True
                         Else
-                            Continue For
+                            bolListed = True
+                            Exit For
                         End If
                     End If
                 Next
+                If bolListed Then Continue For
 
                 SetNewWorkFile(strWorkPDFPath, lstKeyTitle, dic.Keys.ToList(), dic.Values.ToList(), "", optMsg)
                 If optMsg = MsgBoxResult.Cancel Then

@@ -93,12 +93,12 @@ Partial Public Class frmWorkTiff
                 If lstWorkTiff.Items.Count > 0 Then lstWorkTiff.Items(0).Selected = True
             End If
 
-            ' Disposal is reached only when nothing above throws. The empty Catch hides every
-            ' error from this handler.
+            ' Disposal is reached only when nothing above throws; an error is shown instead.
             frmPatternEdit.Dispose()
             frmPatternEdit = Nothing
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
         End Try
 
     End Sub
@@ -658,6 +658,7 @@ Partial Public Class frmWorkTiff
             frmNameChange = Nothing
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
         End Try
     End Sub
 

@@ -543,6 +543,7 @@ Partial Public Class frmWorkTiff
             chkRotation.Checked = False
             Dim frm As New frmRemoveNoise(Me)
             frm.ShowDialog()
+            frm.Dispose()
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)

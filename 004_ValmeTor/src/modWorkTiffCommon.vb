@@ -230,11 +230,13 @@ Module modWorkTiffCommon
     ''' <param name="intHeight"></param>
     ''' <remarks></remarks>
     Public Function CreateThumbnail(frmTarget As frmWorkTiff, imgTarget As Image, intWidth As Integer, intHeight As Integer, intMulti As numListViewType) As Image
+        Dim bmp As Bitmap = Nothing
+        Dim g As Graphics = Nothing
         Try
-            Dim bmp As New Bitmap(intWidth, intHeight)
-            Dim g As Graphics = Graphics.FromImage(bmp)
+            bmp = New Bitmap(intWidth, intHeight)
+            g = Graphics.FromImage(bmp)
             ' The white fill shows as borders wherever the scaled image does not cover the box.
-            g.FillRectangle(New SolidBrush(Color.White), 0, 0, intWidth, intHeight)
+            g.FillRectangle(Brushes.White, 0, 0, intWidth, intHeight)
 
             '表示倍率の計算
             Dim dRateW As Double = CInt(intWidth) / CDbl(imgTarget.Width)
@@ -273,6 +275,8 @@ Module modWorkTiffCommon
 
         Catch ex As Exception
             ' Any failure shows a message box and returns Nothing, so callers must handle Nothing.
+            If g IsNot Nothing Then g.Dispose()
+            If bmp IsNot Nothing Then bmp.Dispose()
             MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
             Return Nothing
 

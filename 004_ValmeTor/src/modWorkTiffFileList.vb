@@ -641,13 +641,16 @@ Module modWorkTiffFileList
                             modValmeTor.frmTarget.AxIK9.File.LoadPage = i
                             If modValmeTor.frmTarget.AxIK9.File.LoadFile() = False Then
                                 MsgBox("画像ファイルの読み取り中にエラーが発生しました。" & vbNewLine & modValmeTor.frmTarget.AxIK9.File.FileName, MsgBoxStyle.Information, Application.ProductName)
-                                Exit For
+                                ' An incomplete page folder is not listed.
+                                DeleteFolderForce(pathTarget)
+                                Return
                             End If
                             modValmeTor.frmTarget.AxIK9.File.FileName = pathTarget & "\" & (i + 1).ToString & ".tif"
                             If File.Exists(modValmeTor.frmTarget.AxIK9.File.FileName) = False Then
                                 If modValmeTor.frmTarget.AxIK9.File.SaveFile(SaveFileConstants.PreferredTIFFFormat, modValmeTor.frmTarget.AxIK9.ImageHandle) = False Then
                                     MsgBox("画像ファイルの読み取り中にエラーが発生しました。" & vbNewLine & modValmeTor.frmTarget.AxIK9.File.FileName, MsgBoxStyle.Information, Application.ProductName)
-                                    Exit For
+                                    DeleteFolderForce(pathTarget)
+                                    Return
                                 End If
                             Else
                                 optMsg = DuplicateMsg(modValmeTor.frmTarget.AxIK9.File.FileName, optMsg)
@@ -832,15 +835,18 @@ Module modWorkTiffFileList
                 ' reused. To force a new thumbnail, set the entry back to Nothing (see
                 ' FileRefresh).
                 If imgWork Is Nothing Then
-                    Dim fileImage As ShellFile = ShellFile.FromFilePath(strKey)
-                    ' The first exception stops the whole pass silently, and the remaining entries
-                    ' stay Nothing until the next pass.
-                    dicFileBitmap(strKey) = fileImage.Thumbnail.ExtraLargeBitmap
+                    ' A file whose thumbnail cannot be made stays Nothing until the next pass,
+                    ' and the later entries go on.
+                    Try
+                        Using fileImage As ShellFile = ShellFile.FromFilePath(strKey)
+                            dicFileBitmap(strKey) = fileImage.Thumbnail.ExtraLargeBitmap
+                        End Using
+                    Catch ex As Exception
+                    End Try
                 End If
-                ' The progress value is the key's position in dicFileBitmap.Keys, not a
-                ' percentage. ProgressChanged uses it as an index, so the dictionary must not
-                ' change while the worker runs.
-                batchWorker.ReportProgress(i, e.Argument)
+                ' The key travels with the width and height, so ProgressChanged does not walk
+                ' dicFileBitmap.Keys while this thread sets its values.
+                batchWorker.ReportProgress(i, New Object() {e.Argument(0), e.Argument(1), strKey})
             Next
 
         Catch ex As Exception
@@ -851,10 +857,9 @@ Module modWorkTiffFileList
     Private Sub bgWorker_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
         Try
             Dim userState As Object() = DirectCast(e.UserState, Object())
-            Dim intIndex As Integer = e.ProgressPercentage
             ' Finds the list item by Name, which AddFileList and UpdateFileList set to the same
             ' key used in dicFileBitmap.
-            Dim strKey As String = dicFileBitmap.Keys(intIndex)
+            Dim strKey As String = CStr(userState(2))
             For Each item As ListViewItem In frmWorkTiff.lstWorkTiff.Items
                 If item.Name = strKey Then
                     UpdateList(frmWorkTiff, item, dicFileBitmap(strKey), CInt(userState(0)), CInt(userState(1)))

@@ -67,6 +67,8 @@ Module modWorkTiffThumbnail
             ' the cursor. ClearThumNail empties the stored path so the next selection reloads.
             If strSelectedPath = modWorkTiffThumbnail.strSelectedPath Then Exit Sub
             modWorkTiffThumbnail.strSelectedPath = strSelectedPath
+            ' The worker of the previous document is stopped before its dictionaries are replaced.
+            CloseThumbnail()
 
             frmTarget.lstThumbnail.Items.Clear()
             frmTarget.imgThumbnail.Images.Clear()
@@ -177,8 +179,13 @@ Module modWorkTiffThumbnail
                     Exit Sub
                 End If
                 If dicPageImage(i) Is Nothing Then
-                    Dim file As ShellFile = ShellFile.FromFilePath(dicPageFilePath(i))
-                    dicPageImage(i) = file.Thumbnail.ExtraLargeBitmap
+                    ' A page that cannot be read keeps its placeholder, and the later pages go on.
+                    Try
+                        Using file As ShellFile = ShellFile.FromFilePath(dicPageFilePath(i))
+                            dicPageImage(i) = file.Thumbnail.ExtraLargeBitmap
+                        End Using
+                    Catch ex As Exception
+                    End Try
                 End If
                 ' The page index travels as ProgressPercentage, not as a percentage; the width and
                 ' height array is passed on as UserState.
@@ -377,13 +384,13 @@ Module modWorkTiffThumbnail
                 frmWorkTiff.lstThumbnail.Items(intTar).Selected = True
             Next
 
-            '表示されていないかを確認、なければ再表示
-            If bolMulti = True Then
-                ViewThumbnailImage(frmWorkTiff, 0, frmWorkTiff.imgThumbnail.ImageSize.Width, frmWorkTiff.imgThumbnail.ImageSize.Height)
-            End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
         Finally
+            '表示されていないかを確認、なければ再表示(移動しなかった場合も)
+            If bolMulti = True Then
+                ViewThumbnailImage(frmWorkTiff, 0, frmWorkTiff.imgThumbnail.ImageSize.Width, frmWorkTiff.imgThumbnail.ImageSize.Height)
+            End If
             frmWorkTiff.Cursor = Cursors.Default
         End Try
     End Sub
@@ -396,10 +403,10 @@ Module modWorkTiffThumbnail
     ' strExt               O       String      削除されたファイルの拡張子
     '*************************************
     Public Sub DeleteThumbnailFile(ByVal frmTarget As frmWorkTiff, ByRef lstFilePath As List(Of String), ByRef strExt As String)
+        Dim bolMulti As Boolean = False                     '切り替え中判定
         Try
             frmTarget.Cursor = Cursors.WaitCursor
             lstFilePath = New List(Of String)
-            Dim bolMulti As Boolean = False                     '切り替え中判定
             If Not bgwThumbnail Is Nothing Then
                 bolMulti = bgwThumbnail.IsBusy
                 If bolMulti = True Then CloseThumbnail()        'サムネイル作成中なら終了待ち
@@ -518,13 +525,13 @@ Module modWorkTiffThumbnail
                 dicPageImage.Remove(dicPageImage.Count - 1)
             Next
 
-            '表示されていないかを確認、なければ再表示
-            If bolMulti = True Then
-                ViewThumbnailImage(frmTarget, 0, frmTarget.imgThumbnail.ImageSize.Width, frmTarget.imgThumbnail.ImageSize.Height)
-            End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
         Finally
+            '表示されていないかを確認、なければ再表示(削除しなかった場合も)
+            If bolMulti = True Then
+                ViewThumbnailImage(frmTarget, 0, frmTarget.imgThumbnail.ImageSize.Width, frmTarget.imgThumbnail.ImageSize.Height)
+            End If
             frmTarget.Cursor = Cursors.Default
         End Try
     End Sub

@@ -55,12 +55,12 @@ namespace AxImageKit9Lib
         public ScanFileFormatConstants FileFormat { get; set; }
         /// <summary>The source Exec uses (empty: the default one).</summary>
         public string DsName { get; set; } = "";
-        /// <summary>After List: the count then each source name, each followed by a comma.</summary>
+        /// <summary>After List: each source name followed by a comma.</summary>
         public string DsNameList { get; private set; } = "";
 
         public bool Initialize(int HWND, short MajorNum, short MinorNum, string VersionInfo, string Manufacturer, string ProductFamily, string ProductName) => true;
         public bool Select() { DsName = Source; return true; }
-        public bool List() { DsNameList = "1," + Source + ","; return true; }
+        public bool List() { DsNameList = Source + ","; return true; }
 
         /// <summary>Scans one page: raises AfterScan with a handle to a blank white 1-bit A4 page at 200 dpi, released afterwards unless the control took it.</summary>
         public bool Exec(int Index)

@@ -9,7 +9,7 @@ using System.IO;
 
 namespace Microsoft.WindowsAPICodePack.Shell
 {
-    public class ShellFile
+    public class ShellFile : IDisposable
     {
         private ShellFile(string path)
         {
@@ -21,6 +21,11 @@ namespace Microsoft.WindowsAPICodePack.Shell
         public static ShellFile FromFilePath(string path)
         {
             return new ShellFile(path);
+        }
+
+        /// <summary>Holds no shell handle, so there is nothing to release.</summary>
+        public void Dispose()
+        {
         }
     }
 

@@ -85,6 +85,9 @@ Public Class PageListTests
         MakeTiff(Path.Combine(strSrc, "a.tif"))
         OpenFolder(frm, strSrc, frm.lstKeyTitle)
         frm.tolSelectScaner.PerformClick()
+        Dim lstDevice As List(Of String) = Nothing
+        Assert.True(New clsIK9Scan(frm, frm.AxIK9).GetScanDeviceList(lstDevice, ""))
+        Assert.Equal({"Scanner"}, lstDevice)
 
         Dim args() As Object = {True, "", ""}
         Assert.True(CBool(Invoke(frm, "ScanTif", args)), CStr(args(2)))

@@ -69,6 +69,37 @@ Public Class PropertyTests
         Assert.Contains("項目名称に「,」を含めることはできません。", lstMessages(1))
     End Sub
 
+    <Fact>
+    Public Sub ListChoicesFollowTheirItemAfterSortingAndACancelledEditKeepsThem()
+        WriteTitleInfo("TYPE_STRING,20,取引先", "TYPE_PRESET,0,区分", "TYPE_CHKBOX,0,書類", "PRESET_LIST:区分", "東京", "大阪", "PRESET_LIST:書類", "請求書", "領収書")
+        Dim frm As frmWorkTiff = StartMainForm()
+
+        Using frmTitle As New frmTitleInfo(frm.lstKeyTitle, frm.lstNamePattern, False)
+            frmTitle.Show()
+            Application.DoEvents()
+            MoveFirstRowLast(frmTitle, frmTitle.grdTitle)
+            Dim lstShown As New List(Of String)
+            frmTitle.grdTitle.CurrentCell = frmTitle.grdTitle.Rows(0).Cells(2)
+            OnDialog(Of frmListEdit)(
+                Sub(f)
+                    lstShown.AddRange(f.lstWord.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+                    f.txtList.Text = "名古屋"
+                    f.btnAdd.PerformClick()
+                    f.btnCancel.PerformClick()
+                End Sub)
+            frmTitle.btnListEdit.PerformClick()
+            Assert.Equal({"東京", "大阪"}, lstShown)
+            Assert.Equal({"東京", "大阪"}, frm.lstKeyTitle(2).lstPreset)
+
+            frmTitle.btnOK.PerformClick()
+
+            Assert.Equal({"登録ファイル名", "区分", "書類", "取引先"}, frmTitle.lstKeyTitle.Select(Function(t) t.strTitle).ToArray())
+            Assert.Equal({"東京", "大阪"}, frmTitle.lstKeyTitle(1).lstPreset)
+            Assert.Equal({"請求書", "領収書"}, frmTitle.lstKeyTitle(2).lstPreset)
+            Assert.Null(frmTitle.lstKeyTitle(3).lstPreset)
+        End Using
+    End Sub
+
 #End Region
 
 #Region "2. name pattern"
@@ -110,6 +141,27 @@ Public Class PropertyTests
         Assert.Equal({"1:0:取引先:", "2:0::_", "1:0:区分:", "3:3::"}, frm.lstNamePattern.Select(Function(p) CInt(p.intType) & ":" & p.intNumberLength & ":" & p.strProperty & ":" & p.strSeparater).ToArray())
         Assert.Equal({"東京", "大阪"}, frm.lstKeyTitle(2).lstPreset)
         Assert.True(frm.lstKeyTitle(1).bolNecessary)
+    End Sub
+
+    <Fact>
+    Public Sub ItemEditorOffersTheListTypeAndSortedRowsKeepTheirItemsSettings()
+        WriteTitleInfo("TYPE_STRING|n,20,取引先", "TYPE_PRESET,0,区分", "PRESET_LIST:区分", "東京", "大阪")
+        Dim frm As frmWorkTiff = StartMainForm()
+
+        Using frmEdit As New frmNamePatternEdit(frm.lstKeyTitle, frm.lstNamePattern, False)
+            frmEdit.Show()
+            Application.DoEvents()
+            Assert.Equal({"0:文字列型", "1:文字列型(IMEオフ)", "2:数値型", "3:日付型", "4:日時型", "5:YES/NO型", "6:リスト型"},
+                         frmEdit.DataSet.Tables("DataType").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1)).ToArray())
+
+            MoveFirstRowLast(frmEdit, frmEdit.grdTitle)
+            frmEdit.btnOK.PerformClick()
+
+            Assert.True(frmEdit.bolResult)
+            Assert.Equal({"登録ファイル名", "区分", "取引先"}, frmEdit.lstKeyTitle.Select(Function(t) t.strTitle).ToArray())
+            Assert.Equal({False, True}, {frmEdit.lstKeyTitle(1).bolNecessary, frmEdit.lstKeyTitle(2).bolNecessary})
+            Assert.Equal({"東京", "大阪"}, frmEdit.lstKeyTitle(1).lstPreset)
+        End Using
     End Sub
 
 #End Region
@@ -228,6 +280,24 @@ Public Class PropertyTests
         Assert.Contains("属性項目[取引先]が未入力です。", Assert.Single(lstMessages))
     End Sub
 
+    <Fact>
+    Public Sub RenameOfADocumentWhoseFileIsGoneIsCancelledWithAMessage()
+        Dim frm As frmWorkTiff = OpenFiles("a")
+        File.Delete(Path.Combine(strWork, "a.tif"))
+        frm.lstWorkTiff.Items(0).Selected = True
+
+        Dim args As New LabelEditEventArgs(0, "b")
+        GetType(frmWorkTiff).GetMethod("lstWorkTiff_AfterLabelEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {frm.lstWorkTiff, args})
+        Dim datEnd As Date = Now.AddSeconds(5)
+        Do While lstMessages.Count = 0 AndAlso Now < datEnd
+            Application.DoEvents()
+        Loop
+
+        Assert.True(args.CancelEdit)
+        Assert.Equal("a.tif", frm.lstWorkTiff.Items(0).Text)
+        Assert.Single(lstMessages)
+    End Sub
+
 #End Region
 
 #Region "5. CSV"
@@ -280,6 +350,26 @@ Public Class PropertyTests
         Assert.Equal({"", "山田商店", ""}, Values(frm, 0))
         Assert.True(CBool(args(1)))
         Assert.Equal("CSVファイルの列名が正しくありません。", args(2))
+    End Sub
+
+    <Fact>
+    Public Sub CsvRowOfADocumentAlreadyListedIsSkippedWithOneMessage()
+        WriteTitleInfo("TYPE_STRING,20,取引先")
+        Dim frm As frmWorkTiff = OpenFiles("doc1", "doc3")
+        Dim strSrc As String = Path.Combine(strRoot, "src")
+        MakeTiff(Path.Combine(strSrc, "doc1.tif"))
+        MakeTiff(Path.Combine(strSrc, "doc3.tif"))
+        WriteCsv("by-title.csv", "タイトル,取引先", "doc1,山田商店")
+        WriteCsv("by-file.csv", "タイトル,取引先", "doc3.tif,佐藤")
+
+        Assert.True(CBool(CallPrivate(frm, "ReadCsvListFile", {Path.Combine(strSrc, "by-title.csv"), False, ""})))
+        Assert.Contains("作業フォルダに同名のファイルが存在します。(doc1.tif)", Assert.Single(lstMessages))
+        lstMessages.Clear()
+        Assert.True(CBool(CallPrivate(frm, "ReadCsvListFile", {Path.Combine(strSrc, "by-file.csv"), False, ""})))
+        Assert.Contains("作業フォルダに同名のファイルが存在します。(doc3.tif)", Assert.Single(lstMessages))
+
+        Assert.Equal({"doc1.tif", "doc3.tif"}, frm.lstWorkTiff.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
+        Assert.Equal({"", ""}, Values(frm, 0))
     End Sub
 
 #End Region
@@ -347,6 +437,13 @@ Public Class PropertyTests
                 f.btnOk.PerformClick()
             End Sub)
         frmTitle.btnListEdit.PerformClick()
+    End Sub
+
+    ' Renumbers the first row of an item editor's grid to come last and sorts through its sort link,
+    ' as a user does.
+    Private Sub MoveFirstRowLast(ByVal frmItems As Form, ByVal grdTitle As DataGridView)
+        grdTitle.Rows(0).Cells(1).Value = grdTitle.Rows.Count + 1
+        frmItems.GetType().GetMethod("lnkSort_LinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmItems, {Nothing, Nothing})
     End Sub
 
     Private Function RegNames(ByVal frm As frmWorkTiff) As String()
