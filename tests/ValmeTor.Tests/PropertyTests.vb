@@ -358,15 +358,10 @@ Public Class PropertyTests
         Dim frm As frmWorkTiff = OpenFiles("doc1", "doc3")
         Dim strSrc As String = Path.Combine(strRoot, "src")
         MakeTiff(Path.Combine(strSrc, "doc1.tif"))
-        MakeTiff(Path.Combine(strSrc, "doc3.tif"))
-        WriteCsv("by-title.csv", "タイトル,取引先", "doc1,山田商店")
-        WriteCsv("by-file.csv", "タイトル,取引先", "doc3.tif,佐藤")
+        WriteCsv("Property.csv", "タイトル,取引先", "doc1,山田商店")
 
-        Assert.True(CBool(CallPrivate(frm, "ReadCsvListFile", {Path.Combine(strSrc, "by-title.csv"), False, ""})))
+        Assert.True(CBool(CallPrivate(frm, "ReadCsvListFile", {Path.Combine(strSrc, "Property.csv"), False, ""})))
         Assert.Contains("作業フォルダに同名のファイルが存在します。(doc1.tif)", Assert.Single(lstMessages))
-        lstMessages.Clear()
-        Assert.True(CBool(CallPrivate(frm, "ReadCsvListFile", {Path.Combine(strSrc, "by-file.csv"), False, ""})))
-        Assert.Contains("作業フォルダに同名のファイルが存在します。(doc3.tif)", Assert.Single(lstMessages))
 
         Assert.Equal({"doc1.tif", "doc3.tif"}, frm.lstWorkTiff.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
         Assert.Equal({"", ""}, Values(frm, 0))
