@@ -576,11 +576,11 @@ Public Class clsPrintTiff
     Public Function SaveTiffAppend(ByVal frmTarget As System.Windows.Forms.Form, ByVal prgStatus As System.Windows.Forms.ProgressBar, ByVal strTiff() As String, ByVal strAppendTiff As String, ByRef strError As String) As Boolean
         Try
 
-            prgStatus.Maximum = System.Linq.Enumerable.Count(strTiff)
+            prgStatus.Maximum = strTiff.Length
             prgStatus.Value = 0
 
             Dim bolRet As Boolean
-            For intLoop As Integer = 0 To System.Linq.Enumerable.Count(strTiff) - 1
+            For intLoop As Integer = 0 To strTiff.Length - 1
 
                 prgStatus.Value = intLoop + 1
                 ' Refresh and DoEvents let the progress bar repaint during the loop. They also let
@@ -638,8 +638,8 @@ Public Class clsPrintTiff
 
             Return True
 
-        Catch xx As Exception
-            strError = xx.Message
+        Catch ex As Exception
+            strError = ex.Message
             Return False
         End Try
     End Function
@@ -651,14 +651,14 @@ Public Class clsPrintTiff
     Public Function SaveTiffAppendPdf(ByVal frmTarget As System.Windows.Forms.Form, ByVal prgStatus As System.Windows.Forms.ProgressBar, ByVal strTiff() As String, ByVal strAppendTiff As String, ByRef strError As String) As Boolean
         Try
 
-            prgStatus.Maximum = System.Linq.Enumerable.Count(strTiff)
+            prgStatus.Maximum = strTiff.Length
             prgStatus.Value = 0
             imgFile.Pdf.SaveFileName = strAppendTiff
             ' Start opens the PDF once. Each page is then AddPage, AddImage and EndPage, and End
             ' finishes the file after the loop.
             imgFile.Pdf.Start()
 
-            For intLoop As Integer = 1 To System.Linq.Enumerable.Count(strTiff) - 1
+            For intLoop As Integer = 1 To strTiff.Length - 1
 
                 prgStatus.Value = intLoop + 1
                 frmTarget.Refresh()
@@ -694,8 +694,8 @@ Public Class clsPrintTiff
 
             Return True
 
-        Catch xx As Exception
-            strError = xx.Message
+        Catch ex As Exception
+            strError = ex.Message
             Return False
         End Try
     End Function
@@ -743,12 +743,12 @@ Public Class clsPrintTiff
     Public Function SaveTiffAppendIk9(ByVal frmTarget As System.Windows.Forms.Form, ByVal objIK As AxImageKit9Lib.AxImageKit, ByVal prgStatus As System.Windows.Forms.ProgressBar, ByVal strTiff() As String, ByVal strAppendTiff As String, ByRef strError As String) As Boolean
         Try
 
-            prgStatus.Maximum = System.Linq.Enumerable.Count(strTiff)
+            prgStatus.Maximum = strTiff.Length
             prgStatus.Value = 0
 
             Dim bolRet As Boolean
 
-            For intLoop As Integer = 0 To System.Linq.Enumerable.Count(strTiff) - 1
+            For intLoop As Integer = 0 To strTiff.Length - 1
 
                 prgStatus.Value = intLoop + 1
                 frmTarget.Refresh()
@@ -804,8 +804,8 @@ Public Class clsPrintTiff
 
             Return True
 
-        Catch xx As Exception
-            strError = xx.Message
+        Catch ex As Exception
+            strError = ex.Message
             Return False
         End Try
     End Function
