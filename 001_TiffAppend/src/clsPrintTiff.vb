@@ -82,7 +82,7 @@ Public Class clsPrintTiff
     Private intMove_X As Integer
     Private intMove_Y As Integer
 
-    Const PIXCEL As Decimal = 25.4D
+    Const MM_PER_INCH As Decimal = 25.4D
 
     Public Sub New(ByVal Setting As clsPrinterSetting)
         objSetting = Setting
@@ -299,10 +299,10 @@ Public Class clsPrintTiff
         ' 210 mm, rounded to an integer.
         Dim intXdpi As Integer = objIK.File.FileXdpi
         If intXdpi = 0 Then intXdpi = 400
-        objPaperInfo.intWidth = (objIK.File.FileWidth / intXdpi) * 25.4
+        objPaperInfo.intWidth = (objIK.File.FileWidth / intXdpi) * MM_PER_INCH
         Dim intYdpi As Integer = objIK.File.FileYdpi
         If intYdpi = 0 Then intYdpi = 400
-        objPaperInfo.intHeight = (objIK.File.FileHeight / intYdpi) * 25.4
+        objPaperInfo.intHeight = (objIK.File.FileHeight / intYdpi) * MM_PER_INCH
         ' A square page counts as portrait. Afterwards intHeight holds the short side and intWidth
         ' the long side, whatever the orientation.
         If objPaperInfo.intWidth > objPaperInfo.intHeight Then
@@ -346,10 +346,10 @@ Public Class clsPrintTiff
 
         Dim intXdpi As Integer = objIK.File.FileXdpi
         If intXdpi = 0 Then intXdpi = 400
-        objPaperInfo.intWidth = (objIK.File.FileWidth / intXdpi) * 25.4
+        objPaperInfo.intWidth = (objIK.File.FileWidth / intXdpi) * MM_PER_INCH
         Dim intYdpi As Integer = objIK.File.FileYdpi
         If intYdpi = 0 Then intYdpi = 400
-        objPaperInfo.intHeight = (objIK.File.FileHeight / intYdpi) * 25.4
+        objPaperInfo.intHeight = (objIK.File.FileHeight / intYdpi) * MM_PER_INCH
         If objPaperInfo.intWidth > objPaperInfo.intHeight Then
             objPaperInfo.intOrientation = Orientation.LANDSCAPE
             intHeight = objPaperInfo.intHeight
@@ -524,10 +524,10 @@ Public Class clsPrintTiff
 
             Dim intXdpi As Integer = objIK.File.FileXdpi
             If intXdpi = 0 Then intXdpi = 400
-            objPaperInfo.intWidth = (objIK.File.FileWidth / intXdpi) * 25.4
+            objPaperInfo.intWidth = (objIK.File.FileWidth / intXdpi) * MM_PER_INCH
             Dim intYdpi As Integer = objIK.File.FileYdpi
             If intYdpi = 0 Then intYdpi = 400
-            objPaperInfo.intHeight = (objIK.File.FileHeight / intYdpi) * 25.4
+            objPaperInfo.intHeight = (objIK.File.FileHeight / intYdpi) * MM_PER_INCH
             If objPaperInfo.intWidth > objPaperInfo.intHeight Then
                 objPaperInfo.intOrientation = Orientation.LANDSCAPE
                 intHeight = objPaperInfo.intHeight
@@ -679,8 +679,8 @@ Public Class clsPrintTiff
 
                 ' The size is set before AddPage, and the image is then drawn over the whole page
                 ' from 0, 0.
-                imgFile.Pdf.DocumentWidth = imageFile.Width / imageFile.HorizontalResolution * 25.4F
-                imgFile.Pdf.DocumentHeight = imageFile.Height / imageFile.VerticalResolution * 25.4F
+                imgFile.Pdf.DocumentWidth = imageFile.Width / imageFile.HorizontalResolution * MM_PER_INCH
+                imgFile.Pdf.DocumentHeight = imageFile.Height / imageFile.VerticalResolution * MM_PER_INCH
 
                 imgFile.Pdf.AddPage()
 
