@@ -119,14 +119,14 @@ namespace Gartavan.ImageKit.Win
             {
                 return null;
             }
-            if (InPtr.IndexOf(';') == -1)
+            if (InPtr.IndexOf(PathListSeparator) == -1)
             {
                 return new string[1]
                 {
                     InPtr
                 };
             }
-            string[] array = InPtr.Split(';');
+            string[] array = InPtr.Split(PathListSeparator);
             int num = array.Length - 1;
             if (array[num].Length < 1)
             {
@@ -209,7 +209,7 @@ namespace Gartavan.ImageKit.Win
                     // Copies one folder name up to the next ';' or the end of the string.
                     for (int i = start; i < num; i++)
                     {
-                        if (dir[i] == ';')
+                        if (dir[i] == PathListSeparator)
                         {
                             break;
                         }
@@ -260,8 +260,8 @@ namespace Gartavan.ImageKit.Win
             {
                 return 0;
             }
-            int num = StrExt.IndexOf(';');
-            for (int i = 0; num != -1 || StrExt.Length > 0; num = StrExt.IndexOf(';'))
+            int num = StrExt.IndexOf(PathListSeparator);
+            for (int i = 0; num != -1 || StrExt.Length > 0; num = StrExt.IndexOf(PathListSeparator))
             {
                 bool flag = false;
                 bool failed = false;
@@ -336,9 +336,9 @@ namespace Gartavan.ImageKit.Win
             {
                 return 0;
             }
-            int num = StrExt.IndexOf(';');
+            int num = StrExt.IndexOf(PathListSeparator);
             int i = 0;
-            for (; num != -1; num = StrExt.IndexOf(';'))
+            for (; num != -1; num = StrExt.IndexOf(PathListSeparator))
             {
                 bool flag = false;
                 string text = StrExt.Substring(0, num);
