@@ -41,7 +41,7 @@ Public Class frmRemoveNoise
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
             If bolExecuted Then
-                frmTarget.Ik9Edit.File.SaveFile(CType(11, ImageKit9Lib.SaveFileConstants), 0) '下書き保存
+                frmTarget.Ik9Edit.File.SaveFile(ImageKit9Lib.SaveFileConstants.ikSaveTIFFLZW, 0) '下書き保存
                 ' ページ更新
                 PageRefresh(frmTarget, intNowPage - 1)
                 ' ファイル更新

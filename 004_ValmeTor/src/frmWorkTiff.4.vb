@@ -566,7 +566,7 @@ Partial Public Class frmWorkTiff
             IK9.DispScaleX = dblFitRate
             IK9.DispScaleY = dblFitRate
 
-            IK9.Display(CType(3, ImageKit9Lib.DispModeConstants))
+            IK9.Display(ImageKit9Lib.DispModeConstants.DISP_ZOOM)
 
             SetScaleValue()
 

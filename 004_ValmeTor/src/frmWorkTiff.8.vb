@@ -662,7 +662,7 @@ Partial Public Class frmWorkTiff
 
     Private Sub optPdfSelect_CheckedChanged(sender As Object, e As EventArgs) Handles optPdfSelect.CheckedChanged
         Try
-            pdfViewer.MouseTool = CType(7, MouseToolType)
+            pdfViewer.MouseTool = MouseToolType.Selection
         Catch ex As Exception
             Debug.Print("Exception - " & System.Reflection.MethodBase.GetCurrentMethod().Name)
         End Try

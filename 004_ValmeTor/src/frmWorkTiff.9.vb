@@ -179,7 +179,7 @@ Partial Public Class frmWorkTiff
             If optPdfDrag.Checked Then
                 pdfViewer.MouseTool = MouseToolType.Pan
             Else
-                pdfViewer.MouseTool = CType(7, MouseToolType)
+                pdfViewer.MouseTool = MouseToolType.Selection
             End If
         Catch ex As Exception
             Debug.Print("Exception - " & System.Reflection.MethodBase.GetCurrentMethod().Name)

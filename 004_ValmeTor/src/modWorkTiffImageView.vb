@@ -200,7 +200,7 @@ Module modWorkTiffImageView
             ' load. The check after the load then drops this call if one did.
             Application.DoEvents()
             ' ファイルを読み込む
-            If Not frmTarget.Ik9Edit.File.LoadFile(CType(0, ImageKit9Lib.LoadFileConstants)) Then
+            If Not frmTarget.Ik9Edit.File.LoadFile(ImageKit9Lib.LoadFileConstants.ikLoad) Then
                 Return
             End If
 
@@ -312,7 +312,7 @@ Module modWorkTiffImageView
 
             ' DefaultButton2 makes No the default, so pressing Enter discards the edit.
             If MsgBox("ごみ取りをしました。保存しますか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, Application.ProductName) = MsgBoxResult.Yes Then
-                frmTarget.Ik9Edit.File.SaveFile(CType(11, ImageKit9Lib.SaveFileConstants), 0) '下書き保存
+                frmTarget.Ik9Edit.File.SaveFile(ImageKit9Lib.SaveFileConstants.ikSaveTIFFLZW, 0) '下書き保存
                 ' ページ更新
                 PageRefresh(frmTarget, intNowPage - 1)
                 ' ファイル更新
@@ -424,7 +424,7 @@ Module modWorkTiffImageView
                     ' keeping the view position.
                     ViewTiffImage(frmTarget, 0, 0, numViewMode.Reload)
                 Else
-                    frmTarget.Ik9Edit.File.SaveFile(CType(11, ImageKit9Lib.SaveFileConstants), 0) '下書き保存
+                    frmTarget.Ik9Edit.File.SaveFile(ImageKit9Lib.SaveFileConstants.ikSaveTIFFLZW, 0) '下書き保存
                     ' ページ更新
                     PageRefresh(frmTarget, intNowPage - 1)
                     ' ファイル更新
@@ -432,7 +432,7 @@ Module modWorkTiffImageView
                 End If
             Else
                 ' Without bolSaveMsg the rotated page is saved without asking.
-                frmTarget.Ik9Edit.File.SaveFile(CType(11, ImageKit9Lib.SaveFileConstants), 0) '下書き保存
+                frmTarget.Ik9Edit.File.SaveFile(ImageKit9Lib.SaveFileConstants.ikSaveTIFFLZW, 0) '下書き保存
                 ' ページ更新
                 PageRefresh(frmTarget, intNowPage - 1)
                 ' ファイル更新
