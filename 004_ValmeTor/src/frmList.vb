@@ -112,11 +112,11 @@ Public Class frmList
                 ' Any other saved mode leaves the list view as it is.
                 Select Case numListView_Back
                     Case numListViewType.ThumbnailLarge
-                        ViewThumbnailList(frmMain, 256, 256, numListViewType.ThumbnailLarge)
+                        ViewThumbnailList(frmMain, SIZE_THUMBNAIL_LARGE, SIZE_THUMBNAIL_LARGE, numListViewType.ThumbnailLarge)
                     Case numListViewType.ThumbnailMedium
-                        ViewThumbnailList(frmMain, 160, 160, numListViewType.ThumbnailMedium)
+                        ViewThumbnailList(frmMain, SIZE_THUMBNAIL_MEDIUM, SIZE_THUMBNAIL_MEDIUM, numListViewType.ThumbnailMedium)
                     Case numListViewType.thumbnailSmall
-                        ViewThumbnailList(frmMain, 80, 80, numListViewType.thumbnailSmall)
+                        ViewThumbnailList(frmMain, SIZE_THUMBNAIL_SMALL, SIZE_THUMBNAIL_SMALL, numListViewType.thumbnailSmall)
                 End Select
             End If
 

@@ -133,11 +133,11 @@ Partial Public Class frmWorkTiff
 
             ' Same sizes as ThumbnailView: 256, 160 or 80 pixels.
             If optThumbnailLarge.Checked Then
-                ChangeSizeThumbnail(Me, 256, 256)
+                ChangeSizeThumbnail(Me, SIZE_THUMBNAIL_LARGE, SIZE_THUMBNAIL_LARGE)
             ElseIf optThumbnailMedium.Checked Then
-                ChangeSizeThumbnail(Me, 160, 160)
+                ChangeSizeThumbnail(Me, SIZE_THUMBNAIL_MEDIUM, SIZE_THUMBNAIL_MEDIUM)
             Else
-                ChangeSizeThumbnail(Me, 80, 80)
+                ChangeSizeThumbnail(Me, SIZE_THUMBNAIL_SMALL, SIZE_THUMBNAIL_SMALL)
             End If
 
         Catch ex As Exception

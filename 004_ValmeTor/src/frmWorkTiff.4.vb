@@ -359,11 +359,11 @@ Partial Public Class frmWorkTiff
             Dim lstFiles As List(Of String) = ofd.FileNames.ToList
             ' Thumbnails are square: 256, 160 or 80 pixels for large, medium and small.
             If optThumbnailLarge.Checked = True Then
-                AddFilesThumbnail(Me, lstFiles, 256, 256)
+                AddFilesThumbnail(Me, lstFiles, SIZE_THUMBNAIL_LARGE, SIZE_THUMBNAIL_LARGE)
             ElseIf optThumbnailMedium.Checked = True Then
-                AddFilesThumbnail(Me, lstFiles, 160, 160)
+                AddFilesThumbnail(Me, lstFiles, SIZE_THUMBNAIL_MEDIUM, SIZE_THUMBNAIL_MEDIUM)
             Else
-                AddFilesThumbnail(Me, lstFiles, 80, 80)
+                AddFilesThumbnail(Me, lstFiles, SIZE_THUMBNAIL_SMALL, SIZE_THUMBNAIL_SMALL)
             End If
 
         Catch ex As Exception
@@ -389,11 +389,11 @@ Partial Public Class frmWorkTiff
 
             Dim lstFiles As List(Of String) = Directory.GetFiles(strFolderPath).ToList
             If optThumbnailLarge.Checked = True Then
-                AddFilesThumbnail(Me, lstFiles, 256, 256)
+                AddFilesThumbnail(Me, lstFiles, SIZE_THUMBNAIL_LARGE, SIZE_THUMBNAIL_LARGE)
             ElseIf optThumbnailMedium.Checked = True Then
-                AddFilesThumbnail(Me, lstFiles, 160, 160)
+                AddFilesThumbnail(Me, lstFiles, SIZE_THUMBNAIL_MEDIUM, SIZE_THUMBNAIL_MEDIUM)
             Else
-                AddFilesThumbnail(Me, lstFiles, 80, 80)
+                AddFilesThumbnail(Me, lstFiles, SIZE_THUMBNAIL_SMALL, SIZE_THUMBNAIL_SMALL)
             End If
 
             ' The scan folder is deleted right after adding, so the added entries must not depend

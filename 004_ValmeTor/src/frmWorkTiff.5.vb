@@ -400,11 +400,11 @@ Partial Public Class frmWorkTiff
             ' Thumbnail edge in pixels: 256 for large, 160 for medium, and 80 when neither option
             ' is checked.
             If optThumbnailLarge.Checked Then
-                AddFilesThumbnail(Me, lstPath, 256, 256)
+                AddFilesThumbnail(Me, lstPath, SIZE_THUMBNAIL_LARGE, SIZE_THUMBNAIL_LARGE)
             ElseIf optThumbnailMedium.Checked Then
-                AddFilesThumbnail(Me, lstPath, 160, 160)
+                AddFilesThumbnail(Me, lstPath, SIZE_THUMBNAIL_MEDIUM, SIZE_THUMBNAIL_MEDIUM)
             Else
-                AddFilesThumbnail(Me, lstPath, 80, 80)
+                AddFilesThumbnail(Me, lstPath, SIZE_THUMBNAIL_SMALL, SIZE_THUMBNAIL_SMALL)
             End If
 
         Catch ex As Exception

@@ -390,11 +390,11 @@ Partial Public Class frmWorkTiff
         ' This re-applies the current view mode. The thumbnails are 256, 160 or 80 pixels square.
         Select Case numListView
             Case numListViewType.ThumbnailLarge
-                ViewThumbnailList(Me, 256, 256, numListViewType.ThumbnailLarge)
+                ViewThumbnailList(Me, SIZE_THUMBNAIL_LARGE, SIZE_THUMBNAIL_LARGE, numListViewType.ThumbnailLarge)
             Case numListViewType.ThumbnailMedium
-                ViewThumbnailList(Me, 160, 160, numListViewType.ThumbnailMedium)
+                ViewThumbnailList(Me, SIZE_THUMBNAIL_MEDIUM, SIZE_THUMBNAIL_MEDIUM, numListViewType.ThumbnailMedium)
             Case numListViewType.thumbnailSmall
-                ViewThumbnailList(Me, 80, 80, numListViewType.thumbnailSmall)
+                ViewThumbnailList(Me, SIZE_THUMBNAIL_SMALL, SIZE_THUMBNAIL_SMALL, numListViewType.thumbnailSmall)
             Case numListViewType.List
                 ViewFileList(Me)
         End Select
@@ -422,7 +422,7 @@ Partial Public Class frmWorkTiff
     Private Sub tolThumbnailLarge_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tolThumbnailLarge.Click
 
         lstWorkTiff.Focus()
-        ViewThumbnailList(Me, 256, 256, numListViewType.ThumbnailLarge)
+        ViewThumbnailList(Me, SIZE_THUMBNAIL_LARGE, SIZE_THUMBNAIL_LARGE, numListViewType.ThumbnailLarge)
     End Sub
 
     ''' <summary>
@@ -434,7 +434,7 @@ Partial Public Class frmWorkTiff
     Private Sub tolThumbnailMedium_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tolThumbnailMedium.Click
 
         lstWorkTiff.Focus()
-        ViewThumbnailList(Me, 160, 160, numListViewType.ThumbnailMedium)
+        ViewThumbnailList(Me, SIZE_THUMBNAIL_MEDIUM, SIZE_THUMBNAIL_MEDIUM, numListViewType.ThumbnailMedium)
     End Sub
 
     ''' <summary>
@@ -446,7 +446,7 @@ Partial Public Class frmWorkTiff
     Private Sub tolThumbnailSmall_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tolThumbnailSmall.Click
 
         lstWorkTiff.Focus()
-        ViewThumbnailList(Me, 80, 80, numListViewType.thumbnailSmall)
+        ViewThumbnailList(Me, SIZE_THUMBNAIL_SMALL, SIZE_THUMBNAIL_SMALL, numListViewType.thumbnailSmall)
     End Sub
 
 #End Region

@@ -38,11 +38,11 @@ Partial Public Class frmWorkTiff
                 Dim td As clsThumbnailImage = CType(lstWorkTiff.SelectedItems(0).Tag, clsThumbnailImage)
                 ' Thumbnails are square: 256, 160 or 80 pixels for large, medium and small.
                 If optThumbnailLarge.Checked = True Then
-                    ViewThumbnail(Me, td, intWait, 256, 256)
+                    ViewThumbnail(Me, td, intWait, SIZE_THUMBNAIL_LARGE, SIZE_THUMBNAIL_LARGE)
                 ElseIf optThumbnailMedium.Checked = True Then
-                    ViewThumbnail(Me, td, intWait, 160, 160)
+                    ViewThumbnail(Me, td, intWait, SIZE_THUMBNAIL_MEDIUM, SIZE_THUMBNAIL_MEDIUM)
                 Else
-                    ViewThumbnail(Me, td, intWait, 80, 80)
+                    ViewThumbnail(Me, td, intWait, SIZE_THUMBNAIL_SMALL, SIZE_THUMBNAIL_SMALL)
                 End If
 
             ElseIf lstSupportFileType.Contains("PDF") = True Then
@@ -194,11 +194,11 @@ Partial Public Class frmWorkTiff
             Me.Cursor = Cursors.WaitCursor
             ' Same sizes as the TIFF page thumbnails: 256, 160 or 80 pixels.
             If optPdfThumbBig.Checked Then
-                pdfThumbnail.ThumbnailSize = New Size(256, 256)
+                pdfThumbnail.ThumbnailSize = New Size(SIZE_THUMBNAIL_LARGE, SIZE_THUMBNAIL_LARGE)
             ElseIf optPdfThumbMiddle.Checked Then
-                pdfThumbnail.ThumbnailSize = New Size(160, 160)
+                pdfThumbnail.ThumbnailSize = New Size(SIZE_THUMBNAIL_MEDIUM, SIZE_THUMBNAIL_MEDIUM)
             Else
-                pdfThumbnail.ThumbnailSize = New Size(80, 80)
+                pdfThumbnail.ThumbnailSize = New Size(SIZE_THUMBNAIL_SMALL, SIZE_THUMBNAIL_SMALL)
             End If
 
         Catch ex As Exception

@@ -64,8 +64,8 @@ Partial Public Class frmWorkTiff
             'マルチページの目印（大256・中160・小80）
             Dim imgMark As Image = picLargeMulti.Image
             imgMultiLargeMark = New Bitmap(imgMark)
-            imgMultiMediumMark = New Bitmap(imgMark, imgMark.Width * 160 \ 256, imgMark.Height * 160 \ 256)
-            imgMultiSmallMark = New Bitmap(imgMark, imgMark.Width * 80 \ 256, imgMark.Height * 80 \ 256)
+            imgMultiMediumMark = New Bitmap(imgMark, imgMark.Width * SIZE_THUMBNAIL_MEDIUM \ SIZE_THUMBNAIL_LARGE, imgMark.Height * SIZE_THUMBNAIL_MEDIUM \ SIZE_THUMBNAIL_LARGE)
+            imgMultiSmallMark = New Bitmap(imgMark, imgMark.Width * SIZE_THUMBNAIL_SMALL \ SIZE_THUMBNAIL_LARGE, imgMark.Height * SIZE_THUMBNAIL_SMALL \ SIZE_THUMBNAIL_LARGE)
 
             '指示ファイル（Title.info）
             Dim strError As String = ""

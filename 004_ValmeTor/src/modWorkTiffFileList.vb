@@ -885,11 +885,11 @@ Module modWorkTiffFileList
             ' Picks the mark size for multi-page items from the thumbnail width. For example, a
             ' width of 200 gives ThumbnailMedium, and 79 or less gives no mark. Single files never
             ' get a mark.
-            If intWidth >= 256 Then
+            If intWidth >= SIZE_THUMBNAIL_LARGE Then
                 ListType = numListViewType.ThumbnailLarge
-            ElseIf intWidth >= 160 Then
+            ElseIf intWidth >= SIZE_THUMBNAIL_MEDIUM Then
                 ListType = numListViewType.ThumbnailMedium
-            ElseIf intWidth >= 80 Then
+            ElseIf intWidth >= SIZE_THUMBNAIL_SMALL Then
                 ListType = numListViewType.thumbnailSmall
             Else
                 ListType = numListViewType.NoMark

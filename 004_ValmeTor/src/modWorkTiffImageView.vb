@@ -100,7 +100,7 @@ Module modWorkTiffImageView
 
             ' Only the image tab loads a page. Tag and the rotation check are reset even when this
             ' returns, and a new document is remembered at its first page for when the tab is shown.
-            If Not frmTarget.tabImage.SelectedIndex = 1 Then
+            If Not frmTarget.tabImage.SelectedIndex = TAB_IKNET2 Then
                 If intMode = numViewMode.FirstPage Then intNowPage = 1
                 Return
             End If

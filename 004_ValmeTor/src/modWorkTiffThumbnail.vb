@@ -135,7 +135,7 @@ Module modWorkTiffThumbnail
         CloseThumbnail()                                        'サムネイル作成中なら終了待ち
         ' Thumbnails are only loaded while the third tab is shown; otherwise rows keep the NoImage
         ' placeholder.
-        If frmTarget.tabImage.SelectedIndex <> 2 Then Exit Sub
+        If frmTarget.tabImage.SelectedIndex <> TAB_THUMBNAIL Then Exit Sub
         'BackgroundWorkerの作成
         bgwThumbnail = New BackgroundWorker()
         AddHandler bgwThumbnail.DoWork, AddressOf bgWorker_DoWork
