@@ -62,7 +62,7 @@ Public Class frmWorkFolder
             ' The control only accepts 100 to 1000. A stored value outside that range throws, and
             ' the Catch below shows the error. This line comes last, so the fields above are
             ' already loaded when that happens.
-            Me.numTifPanSize.Value = CType(My.Settings.TifPanSize, Integer)
+            Me.numTifPanSize.Value = My.Settings.TifPanSize
 
 
         Catch ex As Exception

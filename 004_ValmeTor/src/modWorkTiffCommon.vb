@@ -239,8 +239,8 @@ Module modWorkTiffCommon
             g.FillRectangle(Brushes.White, 0, 0, intWidth, intHeight)
 
             '表示倍率の計算
-            Dim dRateW As Double = CInt(intWidth) / CDbl(imgTarget.Width)
-            Dim dRateH As Double = CInt(intHeight) / CDbl(imgTarget.Height)
+            Dim dRateW As Double = intWidth / imgTarget.Width
+            Dim dRateH As Double = intHeight / imgTarget.Height
             ' The smaller ratio keeps the aspect ratio. A 1000x2000 image in 160x160 gives rates
             ' 0.16 and 0.08, so it is drawn 80x160 at x 40, y 0.
             Dim dRate As Double = Math.Min(dRateW, dRateH)
