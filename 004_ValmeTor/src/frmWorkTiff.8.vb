@@ -107,9 +107,7 @@ Partial Public Class frmWorkTiff
     End Sub
     Private Function SetNameFromProperty() As Boolean
         Dim i, j, k As Integer
-        Dim strValue As String
         Dim dPropInt As Dictionary(Of String, Integer)
-        Dim dSerial As Dictionary(Of String, Integer)
         Dim dNameSerialCount As Dictionary(Of String, Integer)
         Dim intZeroCount As Integer
         Dim strSerialCountFormat As String

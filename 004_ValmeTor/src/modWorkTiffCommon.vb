@@ -795,8 +795,6 @@ Module modWorkTiffCommon
 
         Try
 
-            Dim intValue As Integer
-
             Select Case datEditTitle.intType
                 Case clsKeyTitle.numDataType.TYPE_DATE  '日付
 

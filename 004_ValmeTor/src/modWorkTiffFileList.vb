@@ -129,7 +129,6 @@ Module modWorkTiffFileList
             Dim batchFolders() As String, batchFiles() As String
             Dim strFolder As String, strData As String, strExt As String
             Dim batchData As KeyValuePair(Of String, String)
-            Dim bolMult As Boolean
             Dim strFolderName As String, strFileePath As String
             Dim strFileName2 As String, strExt2 As String
 
@@ -231,7 +230,6 @@ Module modWorkTiffFileList
             Dim strData As String
             Dim strPath1 As String
             Dim strExt As String
-            Dim strExt2 As String
 
             Dim intFileNum As Integer
 
@@ -369,7 +367,6 @@ Module modWorkTiffFileList
         Dim hinban As String
         Dim strList As New List(Of String)     ' 一覧値
         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding("Shift_JIS")
-        Dim strAll As Boolean = True
         For Each keyTitle As clsKeyTitle In lstKeyTitle
             hinban = ""
             If Not lstTitle Is Nothing AndAlso lstTitle.Contains(keyTitle.strTitle) Then
