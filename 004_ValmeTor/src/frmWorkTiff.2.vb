@@ -102,8 +102,8 @@ Partial Public Class frmWorkTiff
             ' The angle is atan(dy/dx) converted to degrees. For example, dx 200 and dy 10 give
             ' atan(0.05) = 0.04996 rad, which is about 2.86°. Clicking the two points in reverse
             ' order flips the sign of both dy and dx, so the angle is the same.
-            Dim intDeskewAngle As Double = Math.Atan(intDeskewHeight / intDeskewWidth) * 180.0 / 3.1416
-            Call Rotation(Me, intDeskewAngle, True, True)
+            Dim dblDeskewAngle As Double = Math.Atan(intDeskewHeight / intDeskewWidth) * 180.0 / 3.1416
+            Call Rotation(Me, dblDeskewAngle, True, True)
             ' Unchecking raises CheckedChanged, which restores the saved RectDraw and
             ' MouseDragImage, hides the marker and sets intDeskewStart back to 0.
             chkRotation.Checked = False
