@@ -1,6 +1,3 @@
-Imports ValmeTor.General
-Imports ValmeTor.frmList.enumFields
-
 Partial Public Class frmWorkTiff
     Inherits System.Windows.Forms.Form
 
