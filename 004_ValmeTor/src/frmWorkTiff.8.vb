@@ -113,7 +113,7 @@ Partial Public Class frmWorkTiff
         Dim strSerialCountFormat As String
         Dim thmb As clsThumbnailImage
         Dim strTitle As String
-        Dim strWorkFolder As String
+        Dim strFileName As String
         Dim strText As String
 
         Dim strPropValue As String
@@ -223,7 +223,7 @@ Partial Public Class frmWorkTiff
 
                 ' The old name is read before the item is overwritten so the undo entry can hold
                 ' both names.
-                strWorkFolder = lstWorkTiff.Items(k).SubItems(0).Text
+                strFileName = lstWorkTiff.Items(k).SubItems(0).Text
                 strTitle = lstWorkTiff.Items(k).SubItems(1).Text
                 thmb.lstValue(0) = strText
                 lstWorkTiff.Items(k).SubItems(1).Text = strText
@@ -233,7 +233,7 @@ Partial Public Class frmWorkTiff
                     DataSet.Tables(0).Rows(0).Item(1) = thmb.lstValue(0)
                 End If
 
-                datUndo.AddDocNameList(strWorkFolder, strTitle, strText)  '登録ファイル名の変更を記録
+                datUndo.AddDocNameList(strFileName, strTitle, strText)  '登録ファイル名の変更を記録
                 tolUndoName.Enabled = True
 
             Next k
