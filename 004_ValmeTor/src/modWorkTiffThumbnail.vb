@@ -156,19 +156,19 @@ Module modWorkTiffThumbnail
             Dim bgwSender As BackgroundWorker = CType(sender, BackgroundWorker)
             '待機時間がある場合
             Dim dblWait As Double = CDbl(e.Argument(0))
-            Dim dblStart As Date
-            Dim dblDef As TimeSpan
+            Dim dtmStart As Date
+            Dim dtmDiff As TimeSpan
             ' Spins for dblWait milliseconds while still checking for cancellation, so a
             ' CloseThumbnail during the delay ends the worker before any thumbnail is read.
             If dblWait > 0 Then
-                dblStart = Now
+                dtmStart = Now
                 Do
                     If bgwSender.CancellationPending Then
                         e.Cancel = True
                         Exit Sub
                     End If
-                    dblDef = Now - dblStart
-                Loop Until dblDef.TotalMilliseconds > dblWait
+                    dtmDiff = Now - dtmStart
+                Loop Until dtmDiff.TotalMilliseconds > dblWait
             End If
             ' Keys are the list rows 0 to n-1 as added by AddList. Rows that already hold a bitmap
             ' are not read from disk again.
