@@ -446,10 +446,8 @@ Partial Public Class frmWorkTiff
             If Not (e.NewValue Is Nothing OrElse e.NewValue.ToString.Trim = "") Then lstValue.Add(e.NewValue.ToString.Trim)
             Select Case lstKeyTitle(intActiveRow).intType
                 Case clsKeyTitle.numDataType.RadioButton
-                    Exit Select
 
                 Case clsKeyTitle.numDataType.EXCEL_TIFF, clsKeyTitle.numDataType.TYPE_CHKBOX
-                    Exit Select
 
                 Case Else
                     For Each Dr In ComboDataSet(intActiveRow).Tables(0).Rows
@@ -477,7 +475,6 @@ Partial Public Class frmWorkTiff
                         Next
                         ComboDataSet(intActiveRow) = lstNewTable
                     End If
-                    Exit Select
             End Select
 
         Catch ex As Exception
