@@ -99,7 +99,7 @@ Public Class frmNamePatternEdit
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub frmTitleInfo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmNamePatternEdit_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
             '項目設定完成画面の初期化
@@ -120,7 +120,7 @@ Public Class frmNamePatternEdit
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub frmTitleInfo_Shown(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub frmNamePatternEdit_Shown(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles MyBase.Shown
         Try
             Me.Cursor = Cursors.WaitCursor
