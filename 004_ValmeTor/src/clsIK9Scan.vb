@@ -31,24 +31,24 @@ Public Class clsIK9Scan
             If objIK.Scan.List Then
                 Dim strDevice As String = objIK.Scan.DsNameList
                 Dim strTemp As String
-                Dim num1 As Integer
+                Dim intComma As Integer
                 strTemp = ""
                 If strDevice <> "" Then
-                    num1 = InStr(strDevice, ",")
-                    If num1 <= 1 Then
+                    intComma = InStr(strDevice, ",")
+                    If intComma <= 1 Then
                         strTemp = ""
                     Else
-                        strTemp = strDevice.Substring(0, num1 - 1)
-                        strDevice = strDevice.Substring(num1)
+                        strTemp = strDevice.Substring(0, intComma - 1)
+                        strDevice = strDevice.Substring(intComma)
                         lstScanDevice.Add(strTemp)
                     End If
                     Do
                         ' InStr is 1-based: 0 means no comma remains and 1 means an empty name,
                         ' and either ends the loop. For "B,C," it takes "B" and leaves "C,".
-                        num1 = InStr(strDevice, ",")
-                        If num1 <= 1 Then Exit Do
-                        strTemp = strDevice.Substring(0, num1 - 1)
-                        strDevice = strDevice.Substring(num1)
+                        intComma = InStr(strDevice, ",")
+                        If intComma <= 1 Then Exit Do
+                        strTemp = strDevice.Substring(0, intComma - 1)
+                        strDevice = strDevice.Substring(intComma)
                         lstScanDevice.Add(strTemp)
                     Loop
                 End If

@@ -413,7 +413,7 @@ Partial Public Class frmWorkTiff
         Dim Dr As DataRow
         Dim Token As String
         Dim lstNewTable As DataSet
-        Dim r As DataRow
+        Dim drNew As DataRow
         Dim i As Integer
 
         Try
@@ -466,10 +466,10 @@ Partial Public Class frmWorkTiff
                         For i = 1 To My.Settings.MaxInputList
                             If lstValue.Count >= i Then
                                 If lstValue(i - 1) <> "" Then
-                                    r = lstNewTable.Tables(0).Rows.Add()
+                                    drNew = lstNewTable.Tables(0).Rows.Add()
                                     If lstValue.Count < i Then Exit For
-                                    r.Item(0) = lstValue(i - 1)
-                                    lstKeyTitle(intActiveRow).lstInput.Add(r.Item(0))
+                                    drNew.Item(0) = lstValue(i - 1)
+                                    lstKeyTitle(intActiveRow).lstInput.Add(drNew.Item(0))
                                 End If
                             End If
                         Next
