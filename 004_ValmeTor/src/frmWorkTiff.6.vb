@@ -63,8 +63,8 @@ Partial Public Class frmWorkTiff
             For Each strBuff As String In strLine
 
                 'ファイル名パターンの行の場合
-                If strBuff.StartsWith("NAME_PATTERN:") Then
-                    Dim strPattern As String = strBuff.Substring("NAME_PATTERN:".Length)
+                If strBuff.StartsWith(TYPE_NAMEPATTERNDEF) Then
+                    Dim strPattern As String = strBuff.Substring(TYPE_NAMEPATTERNDEF.Length)
                     'カンマで分割し、個数チェック
                     strWork = strPattern.Split(New Char() {","c}, 3)
                     'カンマが２つの場合Ｏ。それ以外ならパターン解析せず次行へ
@@ -102,21 +102,21 @@ Partial Public Class frmWorkTiff
                         End If
                         '財務省領収書対応 - E N D - 2020/09/29 
                     End If
-                ElseIf strBuff.StartsWith("INPUT_LIST:") Then
+                ElseIf strBuff.StartsWith(TYPE_INPUTLIST) Then
                     ' Each header clears the other two, so later lines feed only this list until
                     ' the next header. Field definitions after a list header are read as list
                     ' values unless a header with an empty title comes first.
-                    strInputListTitle = strBuff.Substring("INPUT_LIST:".Length)
+                    strInputListTitle = strBuff.Substring(TYPE_INPUTLIST.Length)
                     strPresetListTitle = ""
                     strPresetListDefaultTitle = ""
-                ElseIf strBuff.StartsWith("PRESET_LIST:") Then
+                ElseIf strBuff.StartsWith(TYPE_PRESETLIST) Then
                     strInputListTitle = ""
-                    strPresetListTitle = strBuff.Substring("PRESET_LIST:".Length)
+                    strPresetListTitle = strBuff.Substring(TYPE_PRESETLIST.Length)
                     strPresetListDefaultTitle = ""
-                ElseIf strBuff.StartsWith("PRESETDEFAULT_LIST:") Then
+                ElseIf strBuff.StartsWith(TYPE_PRESETDEFAULTLIST) Then
                     strInputListTitle = ""
                     strPresetListTitle = ""
-                    strPresetListDefaultTitle = strBuff.Substring("PRESETDEFAULT_LIST:".Length)
+                    strPresetListDefaultTitle = strBuff.Substring(TYPE_PRESETDEFAULTLIST.Length)
                 ElseIf strInputListTitle <> "" Then
                     '登録タイトル設定中ならば
                     '空でないなら
@@ -190,27 +190,27 @@ Partial Public Class frmWorkTiff
                         Dim cls As New clsKeyTitle
                         '先頭をTypeに
                         Select Case strWork(0).Trim
-                            Case "TYPE_DATE", "TYPE_DATE|n"
+                            Case TYPE_DATE, TYPE_DATE_N
                                 cls.intType = clsKeyTitle.numDataType.TYPE_DATE
-                            Case "TYPE_DATETIME", "TYPE_DATETIME|n"
+                            Case TYPE_DATETIME, TYPE_DATETIME_N
                                 cls.intType = clsKeyTitle.numDataType.TYPE_DATETIME
-                            Case "TYPE_NUMBER", "TYPE_NUMBER|n"
+                            Case TYPE_NUMBER, TYPE_NUMBER_N
                                 cls.intType = clsKeyTitle.numDataType.TYPE_NUMBER
-                            Case "TYPE_STRING", "TYPE_STRING|n"
+                            Case TYPE_STRING, TYPE_STRING_N
                                 cls.intType = clsKeyTitle.numDataType.TYPE_STRING
-                            Case "TYPE_STRINGIMEOFF", "TYPE_STRINGIMEOFF|n"
+                            Case TYPE_STRINGIMEOFF, TYPE_STRINGIMEOFF_N
                                 cls.intType = clsKeyTitle.numDataType.TYPE_STRINGIMEOFF
-                            Case "TYPE_YESNO", "TYPE_YESNO|n"
+                            Case TYPE_YESNO, TYPE_YESNO_N
                                 cls.intType = clsKeyTitle.numDataType.TYPE_YESNO
-                            Case "TYPE_PRESET", "TYPE_PRESET|n"
+                            Case TYPE_LIST, TYPE_LIST_N
                                 cls.intType = clsKeyTitle.numDataType.TYPE_LIST
-                            Case "TYPE_CHKBOX", "TYPE_CHKBOX|n"
+                            Case TYPE_CHKBOX, TYPE_CHKBOX_N
                                 cls.intType = clsKeyTitle.numDataType.TYPE_CHKBOX
-                            Case "TYPE_TODAY", "TYPE_TODAY|n"
+                            Case TYPE_TODAY, TYPE_TODAY_N
                                 cls.intType = clsKeyTitle.numDataType.TYPE_TODAY
                         End Select
                         '必須項目なら（末尾が"|n"なら）
-                        cls.bolNecessary = strWork(0).Trim.EndsWith("|n")
+                        cls.bolNecessary = strWork(0).Trim.EndsWith(TYPE_NECESURY)
                         '２番目の要素をピリオドで分割（最大２個）して入れる
                         Dim strWork2() As String = strWork(1).Trim.Split(New Char() {"."c}, 2)
                         '第１要素が数値ならば
