@@ -143,7 +143,7 @@ Partial Public Class frmWorkTiff
 
                 ' Tiff合成プログラム実行
 
-                Dim strPath As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "TiffAppend.exe")
+                Dim strPath As String = IO.Path.Combine(My.Application.Info.DirectoryPath, NAME_TIFFAPPENDPG)
 
                 If File.Exists(strPath) = False Then
                     strError = "Tiff合成プログラムがありません。"
