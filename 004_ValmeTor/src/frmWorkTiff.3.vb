@@ -246,11 +246,11 @@ Partial Public Class frmWorkTiff
 
             'エントリー処理を実行
             Dim ConvFrm As frmOutEach = New frmOutEach(lblTif.Visible)
-            Dim intRet As DialogResult = ConvFrm.ShowDialog()
+            Dim dlgResult As DialogResult = ConvFrm.ShowDialog()
             ConvFrm.Dispose()
             ConvFrm = Nothing
             ' A cancelled dialog ends the export before anything is staged.
-            If intRet = DialogResult.Cancel Then Exit Sub
+            If dlgResult = DialogResult.Cancel Then Exit Sub
 
             ' The per-document target folder is read after the dialog has closed.
             Dim strOrg As String = strEachSubFolderPath
