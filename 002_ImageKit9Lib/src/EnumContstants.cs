@@ -97,8 +97,8 @@ namespace ImageKit9Lib
     }
 
     /// <summary>
-    /// DISP_ZOOM comes last, so it is 3: callers pass CType(3, DispModeConstants) after setting
-    /// the display scale themselves.
+    /// DISP_ZOOM comes last, so it is 3: callers pass DISP_ZOOM after setting the display scale
+    /// themselves.
     /// </summary>
     public enum DispModeConstants
     { 

@@ -19,7 +19,7 @@ namespace Atalasoft.Imaging.WinControls
     {
         None = 0,
         Pan = 1,
-        /// <summary>Rectangle selection (the program sets CType(7, MouseToolType) for its select option).</summary>
+        /// <summary>Rectangle selection (the program's select option).</summary>
         Selection = 7
     }
 
