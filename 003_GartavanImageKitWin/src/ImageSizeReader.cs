@@ -465,7 +465,7 @@ namespace Gartavan.ImageKit.Win
 				ushort check = 0;
 				ushort words;
 				int position = 0;
-				for (int num = 0; num < 10; num++)
+				for (int i = 0; i < 10; i++)
 				{
 					words = System.BitConverter.ToUInt16(WMF, position);
 					position += 2;

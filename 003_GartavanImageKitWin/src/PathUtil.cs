@@ -126,15 +126,15 @@ namespace Gartavan.ImageKit.Win
                     InPtr
                 };
             }
-            string[] array = InPtr.Split(PathListSeparator);
-            int num = array.Length - 1;
-            if (array[num].Length < 1)
+            string[] dirs = InPtr.Split(PathListSeparator);
+            int last = dirs.Length - 1;
+            if (dirs[last].Length < 1)
             {
-                string[] array2 = new string[num];
-                Array.Copy(array, array2, num);
-                return array2;
+                string[] trimmed = new string[last];
+                Array.Copy(dirs, trimmed, last);
+                return trimmed;
             }
-            return array;
+            return dirs;
         }
 
         /// <summary>
@@ -146,38 +146,38 @@ namespace Gartavan.ImageKit.Win
         {
             bool result = false;
             Ext.Length = 0;
-            string text = File.ToUpper();
+            string upperName = File.ToUpper();
             for (int i = 0; i < ExtArray.Length; i++)
             {
                 if (ExtArray[i].Length < 1)
                 {
                     continue;
                 }
-                int num = ExtArray[i].IndexOf('.');
-                string text2;
+                int dot = ExtArray[i].IndexOf('.');
+                string entryExt;
                 // An entry without a '.' is taken as a bare extension.
-                if (num == -1)
+                if (dot == -1)
                 {
-                    text2 = ExtArray[i].ToUpper();
+                    entryExt = ExtArray[i].ToUpper();
                 }
                 else
                 {
                     try
                     {
-                        text2 = ExtArray[i].Substring(num + 1).ToUpper();
+                        entryExt = ExtArray[i].Substring(dot + 1).ToUpper();
                     }
                     catch
                     {
-                        text2 = "";
+                        entryExt = "";
                     }
                 }
-                string b = (string)ResourceStrings.ResourceTextAt46() + text2;
+                string dotExt = (string)ResourceStrings.ResourceTextAt46() + entryExt;
                 // Path.GetExtension keeps the leading dot, so it is compared against the prefix
                 // plus the extension text.
-                string extension = Path.GetExtension(text);
-                if (string.Compare(extension, b, true) == 0)
+                string extension = Path.GetExtension(upperName);
+                if (string.Compare(extension, dotExt, true) == 0)
                 {
-                    Ext.Append(text2);
+                    Ext.Append(entryExt);
                     result = true;
                     break;
                 }
@@ -260,33 +260,33 @@ namespace Gartavan.ImageKit.Win
             {
                 return 0;
             }
-            int num = StrExt.IndexOf(PathListSeparator);
-            for (int i = 0; num != -1 || StrExt.Length > 0; num = StrExt.IndexOf(PathListSeparator))
+            int sep = StrExt.IndexOf(PathListSeparator);
+            for (int i = 0; sep != -1 || StrExt.Length > 0; sep = StrExt.IndexOf(PathListSeparator))
             {
-                bool flag = false;
+                bool found = false;
                 bool failed = false;
-                string text;
-                if (num != -1)
+                string pattern;
+                if (sep != -1)
                 {
-                    text = StrExt.Substring(0, num);
+                    pattern = StrExt.Substring(0, sep);
                 }
                 else
                 {
-                    text = StrExt;
+                    pattern = StrExt;
                 }
-                string path = IncludeBackslash(dir) + text;
+                string path = IncludeBackslash(dir) + pattern;
                 try
                 {
                     // A pattern without '?' or '*' is reduced to its file-name part by FileInfo.
                     // Wildcard patterns are kept unchanged, because FileInfo may reject them.
-                    if (text.IndexOfAny(new char[2]
+                    if (pattern.IndexOfAny(new char[2]
                     {
                         '?',
                         '*'
                     }) == -1)
                     {
                         FileInfo fileInfo = new FileInfo(path);
-                        text = fileInfo.Name;
+                        pattern = fileInfo.Name;
                     }
                 }
                 catch
@@ -300,23 +300,23 @@ namespace Gartavan.ImageKit.Win
                     {
                         for (i = 0; i < ExtArray.Count; i++)
                         {
-                            if (string.Compare(ExtArray[i], text, true) == 0)
+                            if (string.Compare(ExtArray[i], pattern, true) == 0)
                             {
-                                flag = true;
+                                found = true;
                                 break;
                             }
                         }
                     }
-                    if (!flag)
+                    if (!found)
                     {
-                        ExtArray.Add(text);
+                        ExtArray.Add(pattern);
                     }
                 }
                 // Removes the consumed segment and its ';'. Clearing StrExt after the last segment
                 // ends the loop.
-                if (num != -1)
+                if (sep != -1)
                 {
-                    StrExt = StrExt.Remove(0, num + 1);
+                    StrExt = StrExt.Remove(0, sep + 1);
                 }
                 else
                 {
@@ -336,28 +336,28 @@ namespace Gartavan.ImageKit.Win
             {
                 return 0;
             }
-            int num = StrExt.IndexOf(PathListSeparator);
+            int sep = StrExt.IndexOf(PathListSeparator);
             int i = 0;
-            for (; num != -1; num = StrExt.IndexOf(PathListSeparator))
+            for (; sep != -1; sep = StrExt.IndexOf(PathListSeparator))
             {
-                bool flag = false;
-                string text = StrExt.Substring(0, num);
+                bool found = false;
+                string pattern = StrExt.Substring(0, sep);
                 if (ExtArray.Count > 0)
                 {
                     for (i = 0; i < ExtArray.Count; i++)
                     {
-                        if (string.Compare(ExtArray[i], text, true) == 0)
+                        if (string.Compare(ExtArray[i], pattern, true) == 0)
                         {
-                            flag = true;
+                            found = true;
                             break;
                         }
                     }
                 }
-                if (!flag)
+                if (!found)
                 {
-                    ExtArray.Add(text);
+                    ExtArray.Add(pattern);
                 }
-                StrExt = StrExt.Remove(0, num + 1);
+                StrExt = StrExt.Remove(0, sep + 1);
             }
             return ExtArray.Count;
         }

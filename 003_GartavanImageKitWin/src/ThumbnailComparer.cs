@@ -36,19 +36,19 @@ namespace Gartavan.ImageKit.Win
                         // Orders by pixel area, not by width or height alone. For example, 100x50
                         // against 80x80 gives 5000 - 6400 = -1400, so the first sorts lower when
                         // ascending.
-                        int n = ((IKSORTDATA)x).Size.Width * ((IKSORTDATA)x).Size.Height;
-                        int n2 = ((IKSORTDATA)y).Size.Width * ((IKSORTDATA)y).Size.Height;
-                        return ((order == SortOrder.Ascending) ? 1 : -1) * (n - n2);
+                        int areaX = ((IKSORTDATA)x).Size.Width * ((IKSORTDATA)x).Size.Height;
+                        int areaY = ((IKSORTDATA)y).Size.Width * ((IKSORTDATA)y).Size.Height;
+                        return ((order == SortOrder.Ascending) ? 1 : -1) * (areaX - areaY);
                     }
                 case ThumbnailSort.FileExtName:
                     {
                         // Slot 0 holds the extension found for x and slot 1 the one for y. A name
                         // that matches no entry leaves its slot null, and string.Compare places
                         // null before any string.
-                        string[] array = new string[2];
+                        string[] matched = new string[2];
                         for (int i = 0; i < 2; i++)
                         {
-                            string c = ((i == 0) ? ((IKSORTDATA)x).pFileName : ((IKSORTDATA)y).pFileName).ToUpper();
+                            string fileName = ((i == 0) ? ((IKSORTDATA)x).pFileName : ((IKSORTDATA)y).pFileName).ToUpper();
                             for (int j = 0; j < extensions.Length; j++)
                             {
                                 // Empty entries in the extension list are skipped.
@@ -58,21 +58,21 @@ namespace Gartavan.ImageKit.Win
                                 }
                                 // Takes the text after the first '.'. When there is no '.',
                                 // IndexOf returns -1, so Substring(0) keeps the whole entry.
-                                int num = extensions[j].IndexOf('.');
-                                string text;
+                                int dot = extensions[j].IndexOf('.');
+                                string ext;
                                 try
                                 {
-                                    text = extensions[j].Substring(num + 1).ToUpper();
+                                    ext = extensions[j].Substring(dot + 1).ToUpper();
                                 }
                                 catch
                                 {
-                                    text = "";
+                                    ext = "";
                                 }
                                 // The file's own extension is compared with the entry's.
-                                string b = "." + text;
-                                if (string.Compare(System.IO.Path.GetExtension(c), b, true) == 0)
+                                string dotExt = "." + ext;
+                                if (string.Compare(System.IO.Path.GetExtension(fileName), dotExt, true) == 0)
                                 {
-                                    array[i] = text;
+                                    matched[i] = ext;
                                     break;
                                 }
                             }
@@ -82,9 +82,9 @@ namespace Gartavan.ImageKit.Win
                             case SortOrder.Ascending:
                                 // Compares slot 0 (x) with slot 1 (y). The descending case swaps
                                 // the operands.
-                                return string.Compare(array[0], array[1], true);
+                                return string.Compare(matched[0], matched[1], true);
                             default:
-                                return string.Compare(array[1], array[0], true);
+                                return string.Compare(matched[1], matched[0], true);
                         }
                     }
                 default:
