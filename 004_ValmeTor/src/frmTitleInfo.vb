@@ -703,8 +703,8 @@ Public Class frmTitleInfo
 
                 lstTitle.Add(TitleName)
 
-                Dim int1 As Integer = 0
-                Dim int2 As Integer = 0
+                Dim intLength As Integer = 0
+                Dim intDecimals As Integer = 0
 
                 '文字列型・数値型の場合
 
@@ -719,18 +719,18 @@ Public Class frmTitleInfo
                         Exit For
                     End If
 
-                    int1 = Row.Cells(4).Value
+                    intLength = Row.Cells(4).Value
 
                 End If
 
                 If Type = clsKeyTitle.numDataType.TYPE_NUMBER Then
 
                     If Not IsDBNull(Row.Cells(5).Value) Then
-                        int2 = Row.Cells(5).Value
+                        intDecimals = Row.Cells(5).Value
                     End If
 
                     '小数以下桁数は長さ以下
-                    If int1 < int2 Then
+                    If intLength < intDecimals Then
                         bolError = True
                         strErr = TitleName & "の長さは小数点以下桁数以上の値を入力してください。"
                         Exit For

@@ -195,7 +195,7 @@ Module modWorkTiffCommon
 
         Dim file As String
         Dim withoutExt As String
-        Dim num As Integer
+        Dim intPage As Integer
 
         For Each file In files
 
@@ -207,11 +207,11 @@ Module modWorkTiffCommon
             If IsNumeric(withoutExt) Then
                 ' IsNumeric also accepts forms such as "2.5" or " 7", which CType rounds to an
                 ' Integer. A value beyond the Integer range throws to the caller.
-                num = CType(withoutExt, Integer)
-                lstPage.Add(num)
+                intPage = CType(withoutExt, Integer)
+                lstPage.Add(intPage)
                 ' Two files mapping to the same number, such as "1.tif" and "01.jpg", make Add
                 ' throw. Nothing is caught here.
-                dicFilePath.Add(num, file)
+                dicFilePath.Add(intPage, file)
             End If
 
         Next
